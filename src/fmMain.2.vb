@@ -310,6 +310,8 @@ Partial Public Class fmMain
         ' These invoice parameters are read from InvPost.ini in the application folder.
         msInvE_BNo = getIni(App.Path & "\InvPost.ini", "PARAM", "BNo")
         msInvE_POSID = getIni(App.Path & "\InvPost.ini", "PARAM", "POSID")
+        ' InvE_Dir is taken relative to the program folder; without it the coded folder stays.
+        If getIni(App.Path & "\InvPost.ini", "PARAM", "InvE_Dir") <> "" Then msInvE_Dir = IO.Path.Combine(App.Path, getIni(App.Path & "\InvPost.ini", "PARAM", "InvE_Dir"))
     End Sub
 
 

@@ -84,12 +84,13 @@ Partial Public Class fmMain
             IO.File.Move(New_PoVer, PoVer)
 
             Dim fi As New System.IO.FileInfo(New_PoVer)
-            Dim url As String = "ftp://203.0.113.10/AlviRel.exe"
+            Dim url As String = "ftp://" & FTPHost() & "/AlviRel.exe"
             Dim request As System.Net.FtpWebRequest = Net.WebRequest.Create(url)
             request.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
             request.Method = System.Net.WebRequestMethods.Ftp.DownloadFile
             request.UseBinary = True
 
+            Try
             Using response As System.Net.FtpWebResponse = request.GetResponse()
                 Using responseStream As IO.Stream = response.GetResponseStream()
                     Using writeStream As IO.FileStream = fi.OpenWrite()
@@ -111,6 +112,9 @@ Partial Public Class fmMain
                     End Using
                 End Using
             End Using
+            Catch ex As Exception
+                IO.File.Move(PoVer, New_PoVer)
+            End Try
         End If
 
         End  'cause the program to terminate immediately

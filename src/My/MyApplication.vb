@@ -35,6 +35,7 @@ Namespace My
                         "UID=<DB_USER>;" & _
                         "PORT=5432;" & _
                         "PWD=<DB_PASSWORD>;"
+                If getIni(gINIFile, "DB", "Host") <> "" Then sDSN = getIni(gINIFile, "DB", "Host")
                 goFC = New FitsConnection(sDSN)
                 ' Success means the connection is open, not merely constructed; goFC is assigned
                 ' even when it is not open.
@@ -54,6 +55,7 @@ Namespace My
                 Dim sConn As String
                 sConn = "Provider=SQLOLEDB.1;Network=dbmssocn;Data Source=203.0.113.10,3533;" & _
                         "Initial Catalog=CustSupp;User ID=sa;Password=<DB_PASSWORD>;"
+                If getIni(gINIFile, "DB", "RMT") <> "" Then sConn = getIni(gINIFile, "DB", "RMT")
                 fc = New FitsConnection(sConn)
                 If fc.IsOpen Then
                     Return fc
