@@ -84,7 +84,7 @@ Namespace C1.Win.C1FlexGrid.Classic
             Public Cells As New List(Of String), Data As Object, Hidden As Boolean, Back As Color
         End Class
         Private Class GCol
-            Public Width As Integer = 64, Hidden As Boolean, Align, FixAlign As TextAlignEnum, Key As String = ""
+            Public Width As Integer = 64, Hidden, Auto As Boolean, Align, FixAlign As TextAlignEnum, Key As String = ""
         End Class
         Private Class EdBox
             Inherits TextBox
@@ -242,7 +242,7 @@ Namespace C1.Win.C1FlexGrid.Classic
                 Return mCols(col).Width
             End Get
             Set(ByVal value As Integer)
-                mCols(col).Width = value : Changed()
+                mCols(col).Width = value : mCols(col).Auto = False : Changed()
             End Set
         End Property
 
@@ -345,11 +345,17 @@ Namespace C1.Win.C1FlexGrid.Classic
             Changed()
         End Sub
 
-        ''' <summary>Widens columns c1 to c2 (-1: the last) to their longest text.</summary>
+        ''' <summary>Widens columns c1 to c2 (-1: the last) to their longest text, again whenever the font changes.</summary>
         Public Sub AutoSizeCols(ByVal c1 As Integer, ByVal c2 As Integer)
             If c2 < 0 Then c2 = mCols.Count - 1
+            For c As Integer = c1 To c2 : mCols(c).Auto = True : Next
+            Measure(c1, c2)
+        End Sub
+
+        Private Sub Measure(ByVal c1 As Integer, ByVal c2 As Integer)
             Using b As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(b)
                 For c As Integer = c1 To c2
+                    If Not mCols(c).Auto Then Continue For
                     Dim w As Integer = 16
                     For Each r As GRow In mRows
                         If r.Cells(c) <> "" Then w = Math.Max(w, CInt(g.MeasureString(r.Cells(c), Font).Width) + 8)
@@ -358,6 +364,11 @@ Namespace C1.Win.C1FlexGrid.Classic
                 Next
             End Using
             Changed()
+        End Sub
+
+        Protected Overrides Sub OnFontChanged(ByVal e As EventArgs)
+            MyBase.OnFontChanged(e)
+            Measure(0, mCols.Count - 1)
         End Sub
 
         ''' <summary>Opens the cell editor (Editable = flexEDKbdMouse, not in fixed cells) after BeforeEdit.</summary>

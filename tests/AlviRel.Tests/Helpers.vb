@@ -45,21 +45,24 @@ Public Module Dlg
     End Function
 
     Private Sub Tick(sender As Object, e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Visible OrElse Not f.Modal OrElse mSeen.Contains(f) Then Continue For
-            mSeen.Add(f)
-            Shown.Add(f.Text & "|" & AllText(f))
-            If mQueue.Count > 0 Then
-                mQueue.Dequeue()(f)
-            ElseIf f.Controls.Find("cmdOK", True).Any(Function(c) c.Visible) AndAlso Not f.Controls.Find("cmdNo", True).Any(Function(c) c.Visible) Then
-                Btn(f, "cmdOK").PerformClick()
-            Else
-                Unexpected &= f.Name & ":" & AllText(f) & " "
-                f.DialogResult = DialogResult.Cancel
-                f.Hide()
-            End If
-            mSeen.Remove(f)
-        Next
+        Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso Not mSeen.Contains(x))
+        If f Is Nothing Then Return
+        mSeen.Add(f)
+        Shown.Add(f.Text & "|" & AllText(f))
+        ' Answered from the message loop, not inside the tick, so that a dialog the answer opens
+        ' gets its own ticks.
+        f.BeginInvoke(Sub()
+                          If mQueue.Count > 0 Then
+                              mQueue.Dequeue()(f)
+                          ElseIf f.Controls.Find("cmdOK", True).Any(Function(c) c.Visible) AndAlso Not f.Controls.Find("cmdNo", True).Any(Function(c) c.Visible) Then
+                              Btn(f, "cmdOK").PerformClick()
+                          Else
+                              Unexpected &= f.Name & ":" & AllText(f) & " "
+                              f.DialogResult = DialogResult.Cancel
+                              f.Hide()
+                          End If
+                          mSeen.Remove(f)
+                      End Sub)
     End Sub
 
     Private Function AllText(c As Control) As String
@@ -121,9 +124,10 @@ Public Module UI
     End Function
 End Module
 
-''' <summary>Empties what the jobs write, keeping the seed rows.</summary>
+''' <summary>Brings the test database back to the seed rows alone.</summary>
 Public Module Db
     Public Sub Reset()
-        goFC.Execute("truncate sin_po, sin_h, sin, sale_h, sale, sale_s, recv_i, recv_o, invoice, inve, invnobe, xxaplog, deptcust restart identity", 0)
+        goFC.Execute("truncate xxcode, xxaplog, xxparam, xxno, stk, supp_po, sin_po, sin_h, sin, sale_h, sale, sale_s, recv_i, recv_o, cust, deptcust, invoice, inve, invnobe restart identity", 0)
+        goFC.Execute(IO.File.ReadAllText(App.Path & "\seed.sql"), 0)
     End Sub
 End Module
