@@ -146,7 +146,7 @@ Partial Public Class fmMain
         ' Fields are positional and comma-separated, so their order is the upload file layout.
         vList = ""
         vList = uINVOICE.InvDate
-        vList = vList & "," & FormatFS(Now(), "HH:mm:SS")
+        vList = vList & "," & FormatFS(Now(), "HH:mm:ss")
         vList = vList & "," & uINVOICE.CheckNo               '單號
         vList = vList & "," & uINVOICE.BNo
         vList = vList & "," & voInvPrn.CarrierCode           '載具
@@ -277,7 +277,7 @@ ErrorHandler:
         End If
 
         vInvNo = ""
-        ProcInvoice(vInvBNo, vDiscountSet, vInvAmt, vSinNo, vInvNo)
+        If Not ProcInvoice(vInvBNo, vDiscountSet, vInvAmt, vSinNo, vInvNo) Then Exit Sub
         vMsg = "發票號碼:" & vInvNo
         frmMsg.ShowMsg(vMsg, "", False)
 
@@ -380,7 +380,7 @@ ErrorHandler:
         vcontent = vcontent & FormatFS(Now, "yyyy/MM/dd") & ","
         vcontent = vcontent & FormatFS(Now, "hh:mm:ss") & ","
         vcontent = vcontent & vBNo
-        WriteText(vcontent, AddBackslash(msInvE_Dir, "\") & "Void\" & vInvNo & ".DEL", Nothing)
+        WriteText(vcontent, AddBackslash(msInvE_Dir, "\") & "VOID\" & vInvNo & ".DEL", Nothing)
 
         If Err.Number <> 0 Then
             bmBase.vMsg = "寫入電子發票上傳檔案有問題,無法刪除發票" & vInvNo

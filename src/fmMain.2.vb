@@ -40,7 +40,7 @@ Partial Public Class fmMain
             ' The month end is the 1st plus one month minus one day, so it lands on the 28th to
             ' 31st as the month has. This parses the text back with CVDate, so gCalendar must give
             ' a string CVDate can read.
-            txtQueryDateE.Text = DateAdd("d", -1, DateAdd("M", 1, CVDate(txtQueryDateB.Text)))
+            txtQueryDateE.Text = FormatFS(DateAdd("d", -1, DateAdd("M", 1, CVDate(txtQueryDateB.Text))), gCalendar)
 
             mSPOGrid = New FitsGrid(fgSPO)
             lblMode.Text = gCustName

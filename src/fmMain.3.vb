@@ -560,6 +560,7 @@ ExitSub:
         ' A new customer is assigned to the current user as sales person.
         lblCSales.Text = gCustName
         mEditCust = New CUST
+        cmdSaveCust.Visible = True
         tabCust.TabVisible = True
         tabPage.SelectedTab = tabCust
         txtCustName.Focus()

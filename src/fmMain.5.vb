@@ -8,7 +8,7 @@ Partial Public Class fmMain
         Dim ColName As String = mSaleGrid.ColumnName(e.Col)
         Dim StkNo As String
 
-        Select Case ColName
+        Select Case ColName.ToLower
             Case "inamt"
                 lblMsg.DisplblMsg("本欄位不可以編輯")
                 e.Cancel = True
@@ -180,10 +180,10 @@ Partial Public Class fmMain
             Exit Sub
         End If
 
-        ' Payment type has no Tag; the chosen value is stored in the text, which is what save
-        ' reads.
+        ' Payment type has no Tag; the chosen description is stored in the text, which is what
+        ' save reads.
         If fmCombo.SelectItem(txt, rs, "請選擇一個單據類別") = False Then Exit Sub
-        txtPayType.Text = txt
+        txtPayType.Text = fmCombo.SelectedValue
     End Sub
 
     Private Sub cmdSaveSale_Click(sender As System.Object, e As System.EventArgs) Handles cmdSaveSale.Click

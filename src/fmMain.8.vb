@@ -413,7 +413,7 @@ ErrorHandler:
         Select Case iColName.ToLower
             Case "price"
                 '第一行是固定的
-                If e.Row > 1 Then
+                If e.Row > 0 Then
                     ' Grid row r maps to mSTKList(r − 1), because row 0 is the header.
                     If mSTKList(e.Row - 1).FixedPrice Then
                         sMsg = "此物料不可變更單價"
@@ -557,14 +557,30 @@ ErrorHandler:
             sSuppNO = Rs.Item("SuppNo") & ""
             sSPONO = Rs.Item("SpoNO") & ""
 
+            '開始 Loop 明細資料.group by stkno
+            goFC.SQL = _
+                "select stkno , price , remark , sum(qty) as sumQty" _
+                & " from sin_po " _
+                & " where spodate >=" & goFC.QuotDate(iSPODateB) _
+                & "     and spodate <= " & goFC.QuotDate(iSPODateE) _
+                & "     and sinno = 'LOCKED' " _
+                & "   and DeptNo = " & QuotStr(sDeptNo) _
+                & "   and SuppNo =  " & QuotStr(sSuppNO) _
+                & "  Group by STKNo ,price , remark " _
+                & "  Order by STKNo ,price , remark "
+
+            RsSIN = goFC.Execute()
+            ' The lines are those of the department and supplier, so a later order of the same pair finds none left.
+            If RsSIN.EOF Then Rs.MoveNext() : Continue Do
+
             '建立 Header 資料
             oSIN_H = New SIN_H()
             sTmp = ""
             cnt = 0
             sSINNO = ""
-            sTmp = FormatFS(Now, "YYMMDD")
+            sTmp = FormatFS(Now, "yyMMdd")
             ' GetNextXXNo fills sSINNO, keyed by the first three characters of the department and
-            ' today's YYMMDD. The stored receipt number is those three characters, then "P", then
+            ' today's yyMMdd. The stored receipt number is those three characters, then "P", then
             ' sSINNO.
             goFC.GetNextXXNo(LeftFS(sDeptNo, 3), sTmp, cnt, sSINNO)
             oSIN_H.DeptNo = sDeptNo
@@ -593,20 +609,6 @@ ErrorHandler:
             oSIN.SlipType = oSIN_H.SlipType
             oSIN.SuppNo = oSIN_H.SuppNO
             oSIN.UserID = oSIN_H.UserID
-
-            '開始 Loop 明細資料.group by stkno
-            goFC.SQL = _
-                "select stkno , price , remark , sum(qty) as sumQty" _
-                & " from sin_po " _
-                & " where spodate >=" & goFC.QuotDate(iSPODateB) _
-                & "     and spodate <= " & goFC.QuotDate(iSPODateE) _
-                & "     and sinno = 'LOCKED' " _
-                & "   and DeptNo = " & QuotStr(sDeptNo) _
-                & "   and SuppNo =  " & QuotStr(sSuppNO) _
-                & "  Group by STKNo ,price , remark " _
-                & "  Order by STKNo ,price , remark "
-
-            RsSIN = goFC.Execute()
 
             Do While Not RsSIN.EOF
                 oSIN.ItemNo += 1

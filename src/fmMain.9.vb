@@ -26,9 +26,7 @@ Partial Public Class fmMain
         lblMsg.Text = ""
         lblSumTotal.Text = ""
 
-        ' Records the query label on cmdSave's Tag. Both sale queries store cmdQueryE's text; the
-        ' receipt query stores cmdQueryC's.
-        cmdSave.Tag = cmdQueryE.Text
+        cmdSave.Tag = cmdQueryG.Text
 
         If aStartDate = "" OrElse aEndDate = "" Then
             DisplblMsg(lblMsg, "查詢起迄日期必需輸入", 0)
@@ -142,7 +140,7 @@ Partial Public Class fmMain
         lblMsg.Text = ""
         lblSumTotal.Text = ""
 
-        cmdSave.Tag = cmdQueryE.Text
+        cmdSave.Tag = cmdQueryH.Text
 
         If aStartDate = "" OrElse aEndDate = "" Then
             DisplblMsg(lblMsg, "查詢起迄日期必需輸入", 0)
@@ -289,7 +287,7 @@ ErrorHandler:
         lblMsg.Text = ""
         lblSumTotal.Text = ""
 
-        cmdSave.Tag = cmdQueryC.Text
+        cmdSave.Tag = cmdQueryI.Text
 
         If aStartDate = "" OrElse aEndDate = "" Then
             DisplblMsg(lblMsg, "查詢起迄日期必需輸入", 0)
@@ -636,10 +634,9 @@ ErrorHandler:
             Me.Enabled = True
             Exit Sub
         End If
-        Me.Enabled = False
-
         ' Sorting by remark first makes values typed into the grid take effect before renumbering.
         cmdRefersh.PerformClick()
+        Me.Enabled = False
 
         For i = 1 To xGrid.LastRow
             ' Renumbers in steps of 10 as four digits: row 1 gives "0010" and row 12 gives "0120".

@@ -914,7 +914,7 @@ Partial Class fmMain
         Me.lblSPONoTitle.ForeColor = System.Drawing.Color.Red
         Me.lblSPONoTitle.Location = New System.Drawing.Point(121, 68)
         Me.lblSPONoTitle.Name = "lblSPONoTitle"
-        Me.lblSPONoTitle.Size = New System.Drawing.Size(107, 18)
+        Me.lblSPONoTitle.Size = New System.Drawing.Size(107, 22)
         Me.lblSPONoTitle.TabIndex = 23
         Me.lblSPONoTitle.Text = "叫貨單號："
         '
@@ -925,7 +925,7 @@ Partial Class fmMain
         Me.lblSPONo.ForeColor = System.Drawing.Color.Red
         Me.lblSPONo.Location = New System.Drawing.Point(224, 68)
         Me.lblSPONo.Name = "lblSPONo"
-        Me.lblSPONo.Size = New System.Drawing.Size(252, 18)
+        Me.lblSPONo.Size = New System.Drawing.Size(252, 22)
         Me.lblSPONo.TabIndex = 22
         '
         'chkHideQtyIsZero
@@ -948,7 +948,7 @@ Partial Class fmMain
         Me.lblSPO_TotalAmt.ForeColor = System.Drawing.Color.Red
         Me.lblSPO_TotalAmt.Location = New System.Drawing.Point(263, 581)
         Me.lblSPO_TotalAmt.Name = "lblSPO_TotalAmt"
-        Me.lblSPO_TotalAmt.Size = New System.Drawing.Size(108, 22)
+        Me.lblSPO_TotalAmt.Size = New System.Drawing.Size(108, 24)
         Me.lblSPO_TotalAmt.TabIndex = 20
         Me.lblSPO_TotalAmt.Text = "999,999"
         Me.lblSPO_TotalAmt.TextAlign = System.Drawing.ContentAlignment.MiddleRight

@@ -2,9 +2,9 @@
 Public Class frmMsg
     Inherits System.Windows.Forms.Form
     Friend lblMsg As New Label With {.Location = New Point(12, 12), .Size = New Size(356, 110), .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right}
-    Friend cmdOK As New Button With {.Text = "確定", .Location = New Point(150, 130), .DialogResult = DialogResult.OK}
-    Friend cmdYes As New Button With {.Text = "是", .Location = New Point(108, 130), .DialogResult = DialogResult.Yes}
-    Friend cmdNo As New Button With {.Text = "否", .Location = New Point(196, 130), .DialogResult = DialogResult.No}
+    Friend cmdOK As New Button With {.Name = "cmdOK", .Text = "確定", .Location = New Point(150, 130), .DialogResult = DialogResult.OK}
+    Friend cmdYes As New Button With {.Name = "cmdYes", .Text = "是", .Location = New Point(108, 130), .DialogResult = DialogResult.Yes}
+    Friend cmdNo As New Button With {.Name = "cmdNo", .Text = "否", .Location = New Point(196, 130), .DialogResult = DialogResult.No}
 
     Public Sub New()
         Me.ClientSize = New Size(380, 165)

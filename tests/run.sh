@@ -9,5 +9,6 @@ flock /tmp/alvirel-build.lock dotnet build -nologo -v q tests/AlviRel.Tests/Alvi
 RUN=$(mktemp -d); trap 'rm -rf "$RUN"' EXIT
 flock /tmp/alvirel-build.lock cp -r tests/AlviRel.Tests/bin/Debug/net48/. "$RUN"
 sed -i "s/FIBO_TEST/$DB/; s/CustSupp_TEST/${DB/FIBO/CustSupp}/" "$RUN/AlviRel.Tests.ini"
+export FONTCONFIG_FILE="$PWD/src/fonts.conf"
 cd "$RUN"
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono AlviRel.Tests.exe "$@"

@@ -43,8 +43,11 @@ Namespace C1.Win.C1Command
 
         Friend Sub ShowPage(ByVal p As C1DockingTabPage, ByVal v As Boolean)
             If v = MyBase.TabPages.Contains(p) Then Return
-            If Not v Then MyBase.TabPages.Remove(p) : Return
-            MyBase.TabPages.Insert(mPages.Take(mPages.IndexOf(p)).Count(Function(x) x.TabVisible), p)
+            If v Then MyBase.TabPages.Insert(mPages.Take(mPages.IndexOf(p)).Count(Function(x) x.TabVisible), p) Else MyBase.TabPages.Remove(p)
+            ' Mono does not tell the page's controls of the form's BindingContext: a list bound while hidden stays empty.
+            If v Then p.BindingContext = BindingContext
+            ' Mono keeps the selected index but not which page shows: the selected page alone is shown.
+            For Each x As Control In MyBase.TabPages : x.Visible = x Is SelectedTab : Next
         End Sub
     End Class
 
