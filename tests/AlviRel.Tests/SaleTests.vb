@@ -137,11 +137,18 @@ Public Class SaleTests
 
     Public Sub TestSaveSale()
         Dim fm = NewMain()
-        Dim no = SavedSale(fm, "A1001", "B2001")
+        UI.Click(fm.cmdAddSale)
+        PickCust("06010001")
+        UI.Click(fm.cmdCust)
+        AddSTK(fm, "A1001") : AddSTK(fm, "B2001")
+        Edit(fm, 1, 6, "20")
+        UI.Click(fm.cmdAddTax)
+        UI.Click(fm.cmdSaveSale)
+        Dim no = fm.lblSInNo.Text
         Check(Saw("銷貨單存檔成功") AndAlso no = "001-" & Format(Now, "yyMMdd") & "-001", "saved with a number: " & no)
         Check(Scalar("select count(*) from sale_h where sinno = '" & no & "' and suppno = '06010001' and sliptype = 'A' and paytype = '月結' and paid = 'N'") = "1", "sale_h")
-        Check(Scalar("select iouamt from recv_i where iouno = '" & no & "' and custno = '06010001'") = "158", "recv_i of the total")
-        Check(Scalar("select string_agg(itemno || stkno || ':' || cost || '/' || costamt, ',' order by itemno) from sale where sinno = '" & no & "'") = "1A1001:35/35,2B2001:55/55,3TAX:0/0", "lines with cost")
+        Check(Scalar("select iouamt from recv_i where iouno = '" & no & "' and custno = '06010001'") = "1355", "recv_i of the total shown as 1,355")
+        Check(Scalar("select string_agg(itemno || stkno || ':' || cost || '/' || costamt, ',' order by itemno) from sale where sinno = '" & no & "'") = "1A1001:35/700,2B2001:55/55,3TAX:0/0", "lines with cost")
         Check(Scalar("select count(*) from sale_s where suppno = '06010001' and sinno = '" & no & "'") = "3", "sale_s")
     End Sub
 
