@@ -2795,7 +2795,7 @@ Partial Class fmMain
         Me.lblSumTotal.Font = New System.Drawing.Font("新細明體", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
         Me.lblSumTotal.Location = New System.Drawing.Point(11, 578)
         Me.lblSumTotal.Name = "lblSumTotal"
-        Me.lblSumTotal.Size = New System.Drawing.Size(984, 21)
+        Me.lblSumTotal.Size = New System.Drawing.Size(984, 25)
         Me.lblSumTotal.TabIndex = 78
         Me.lblSumTotal.Text = "查詢日期"
         '

@@ -1,7 +1,8 @@
 ''' <summary>選擇日期</summary>
 Public Class frmDate
     Inherits System.Windows.Forms.Form
-    Friend calDate As New MonthCalendar With {.Location = New Point(10, 10), .MaxSelectionCount = 1}
+    ' 8 point: under Mono the day numbers of a larger font do not fit their rows and are not drawn.
+    Friend calDate As New MonthCalendar With {.Location = New Point(10, 10), .MaxSelectionCount = 1, .Font = New Font(FontFamily.GenericSansSerif, 8)}
     Friend cmdOK As New Button With {.Text = "確定", .DialogResult = DialogResult.OK}
     Friend cmdCancel As New Button With {.Text = "取消", .DialogResult = DialogResult.Cancel}
     ''' <summary>選到的日期, gCalendar 格式</summary>
