@@ -48,6 +48,7 @@ Public Class RecvTests
         Pay(fm, "63")
         fm.tabPage.SelectedTab = fm.tabMode
         Check(fm.lblIouTotalAmt.Text = "63" AndAlso fm.lblNRTotalAmt.Text = "43", "after a partial and a full payment: " & fm.lblIouTotalAmt.Text & "/" & fm.lblNRTotalAmt.Text)
+        Check(fm.tabPage.TabPages.Count = 10 AndAlso Not fm.tabRECV.TabVisible AndAlso fm.tabPage.TabPages(9) Is fm.tabInvSetting AndAlso fm.tabInvSetting.TabVisible, "back on the mode tab the others are hidden by index, the last stays")
     End Sub
 
     Public Sub TestQueryRecv()
