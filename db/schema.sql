@@ -9,17 +9,11 @@ create table xxparam (rno serial primary key, paramname text unique, paramvalue 
 create table xxno (rno serial primary key, code text, prefix text, lastno integer default 0, filedate timestamp default now(),
   unique (code, prefix));
 
-create table stk (rno serial primary key, stkno text default '', stkno_s text default '', ltype text default '',
-  stkname text default '', stkdscp text default '', lastqty numeric, lastamt numeric, inqty numeric, inamt numeric,
-  outqty numeric, outamt numeric, stkqty numeric, qty1 numeric, qty2 numeric, qty3 numeric, qty4 numeric, qty5 numeric,
-  qty6 numeric, qty7 numeric, qty8 numeric, qty9 numeric, qty10 numeric, safeqty numeric, avgprice numeric,
-  saleprice numeric, pricerate numeric, buyprice numeric, buydate date, buysuppno text default '', stkflag text default '',
-  unit text default '', uunit text default '', sunit text default '', dunit text default '', dspec text default '',
-  uqty numeric, purpriceb numeric, purpricee numeric, purqtyb numeric, purqtye numeric, imagefile text default '',
-  upduserid text default '', intax text default '', minbuy numeric, storeid text default '', filedate timestamp default now());
-create table supp_po (rno serial primary key, pono text default '', podateb date, podatee date, stkno text default '',
-  deptno text default '', suppno text default '', poflag text default '', bestbuy text default '', ponum numeric,
-  poprice numeric, filedate timestamp default now());
+create table stk (rno serial primary key, stkno text default '', ltype text default '', stkname text default '',
+  stkdscp text default '', saleprice numeric, buyprice numeric, stkflag text default '', unit text default '',
+  uunit text default '', dunit text default '', dspec text default '', filedate timestamp default now());
+create table supp_po (rno serial primary key, stkno text default '', deptno text default '', suppno text default '',
+  bestbuy text default '', poprice numeric, filedate timestamp default now());
 
 create table sin_po (rno serial primary key, spono text default '', potype text default '', batchno text default '',
   spodate date, deptno text default '', suppno text default '', stkno text default '', spec text default '',
@@ -72,7 +66,7 @@ create table invoice (rno serial primary key, invno text default '', checkno tex
   invmonth text default '', storeid text default '', userid text default '', posid text default '', bno text default '',
   scharge numeric, invamt numeric, invtype text default '', remark text default '', delmark text default '',
   filedate timestamp default now(), upddate timestamp);
-create table inve (rno serial primary key, invno text default '', seqno integer, dscp text default '', qty numeric,
+create table inve (rno serial primary key, invno text default '', dscp text default '', qty numeric,
   price numeric, amt numeric, filedate timestamp default now());
 create table invnobe (rno serial primary key, invnob text default '', invnoe text default '', invnonext text default '',
   batchid text default '', invyear text default '', invmonth text default '', inuseflag text default '',

@@ -8,10 +8,6 @@ Public Class CUST
         MyBase.New("CUST")
     End Sub
 
-    Public Sub New(ByVal pCnt As FitsConnection)
-        MyBase.New("CUST", pCnt)
-    End Sub
-
     Public Sub New(ByVal pRS As FitsRS)
         MyBase.New("CUST", pRS)
     End Sub

@@ -8,14 +8,6 @@ Public Class DeptCust
         MyBase.New("DeptCust")
     End Sub
 
-    Public Sub New(ByVal pCnt As FitsConnection)
-        MyBase.New("DeptCust", pCnt)
-    End Sub
-
-    Public Sub New(ByVal pRS As FitsRS)
-        MyBase.New("DeptCust", pRS)
-    End Sub
-
     Public Property DeptNo() As String
         Get
             Return Me("DeptNo")

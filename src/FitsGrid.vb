@@ -165,15 +165,6 @@ Public Class FitsGrid
         End Set
     End Property
 
-    Public Property ColHidden(ByVal piCol As Integer) As Boolean
-        Get
-            Return mGrid.ColHidden(piCol)
-        End Get
-        Set(ByVal value As Boolean)
-            mGrid.ColHidden(piCol) = value
-        End Set
-    End Property
-
     Public Property ColHidden(ByVal psName As String) As Boolean
         Get
             Return mGrid.ColHidden(Item(psName))

@@ -8,14 +8,6 @@ Public Class INVOICE
         MyBase.New("INVOICE")
     End Sub
 
-    Public Sub New(ByVal pCnt As FitsConnection)
-        MyBase.New("INVOICE", pCnt)
-    End Sub
-
-    Public Sub New(ByVal pRS As FitsRS)
-        MyBase.New("INVOICE", pRS)
-    End Sub
-
     Public Property InvNo() As String
         Get
             Return Me("InvNo")

@@ -25,8 +25,8 @@ Public Module InvE
         Try
             poPrn.InvPreTaxAmt = Math.Round(poPrn.InvAmt / 1.05D, 0, MidpointRounding.AwayFromZero)
             poPrn.NTAmt = 0
-            If goFC.ExecuteParam("insert into inve (invno, seqno, dscp, qty, price, amt) values (?, ?, ?, ?, ?, ?)", _
-                                 poPrn.InvNO, 1, psTotalDscp, 1, poPrn.InvAmt, poPrn.InvAmt) <> 1 Then Return False
+            If goFC.ExecuteParam("insert into inve (invno, dscp, qty, price, amt) values (?, ?, ?, ?, ?)", _
+                                 poPrn.InvNO, psTotalDscp, 1, poPrn.InvAmt, poPrn.InvAmt) <> 1 Then Return False
             plsItems.Add(psTotalDscp & ":" & poPrn.InvAmt & ":1: :" & poPrn.InvAmt & ":")
             Return True
         Catch ex As Exception

@@ -6,7 +6,7 @@ Public Module bmBase
     Public gCustName As String = ""
     Public gCorpName As String = ""
     Public gCalendar As String = "yyyy-MM-dd"
-    Public gAmtFmt As String = "#,##0"
+    Public gAmtFmt As String = "#,##0.##"
     Public gDateSep As String = "-"
     Public gINIFile As String = ""
     Public gLOGFile As String = ""

@@ -378,7 +378,7 @@ ErrorHandler:
         vcontent = ""
         vcontent = vDate & ","
         vcontent = vcontent & FormatFS(Now, "yyyy/MM/dd") & ","
-        vcontent = vcontent & FormatFS(Now, "hh:mm:ss") & ","
+        vcontent = vcontent & FormatFS(Now, "HH:mm:ss") & ","
         vcontent = vcontent & vBNo
         WriteText(vcontent, AddBackslash(msInvE_Dir, "\") & "VOID\" & vInvNo & ".DEL", Nothing)
 

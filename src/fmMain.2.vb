@@ -311,7 +311,8 @@ Partial Public Class fmMain
         msInvE_BNo = getIni(App.Path & "\InvPost.ini", "PARAM", "BNo")
         msInvE_POSID = getIni(App.Path & "\InvPost.ini", "PARAM", "POSID")
         ' InvE_Dir is taken relative to the program folder; without it the coded folder stays.
-        If getIni(App.Path & "\InvPost.ini", "PARAM", "InvE_Dir") <> "" Then msInvE_Dir = IO.Path.Combine(App.Path, getIni(App.Path & "\InvPost.ini", "PARAM", "InvE_Dir"))
+        Dim sInvE_Dir As String = getIni(App.Path & "\InvPost.ini", "PARAM", "InvE_Dir")
+        If sInvE_Dir <> "" Then msInvE_Dir = IO.Path.Combine(App.Path, sInvE_Dir)
     End Sub
 
 

@@ -284,9 +284,12 @@ Partial Public Class fmMain
                 rs.MoveNext()
             End While
         End With
-        ' The detail of the first listed order is loaded automatically.
+        ' The first listed order becomes the current order: its lines, number, date and remark.
         If mSPOListGrid.Rows > 1 Then
             QuerySPODetail(mSPOListGrid.Item(1, "spono"))
+            txtSPODate.Text = mSPOListGrid.Item(1, "spodate")
+            txtSPORemark.Text = mSPOListGrid.Item(1, "remark")
+            lblSPONo.Text = mSPOListGrid.Item(1, "spono")
         End If
         mSPOListGrid.AutoSize(0, -1)
         tabQuerySPO.TabVisible = True

@@ -109,6 +109,12 @@ Partial Public Class fmMain
                     cntRMT.SQL = "update custdata set custno = " + QuotStr(mEditCust.CustNo, False) + " where rno = " & iRNo
                     cntRMT.Execute("", 0)
                 End If
+                ' The pair as loaded (the Tags) no longer names the customer when another store is saved.
+                If cboStoreName.Tag & "" <> "" AndAlso (cboStoreType.Tag <> sStoreType OrElse cboStoreName.Tag <> sStoreName) Then
+                    cntRMT.ExecuteParam("update custdata set custno = '' where corpname = ? and custname = ? and custno = ?", cboStoreType.Tag & "", cboStoreName.Tag & "", mEditCust.CustNo)
+                End If
+                cboStoreType.Tag = sStoreType
+                cboStoreName.Tag = sStoreName
             End If
 
             ' The new short name replaces the old one in deptcust, recv_o and recv_i, only for

@@ -598,6 +598,8 @@ ErrorHandler:
         cboPayMode.SelectedIndex = 0
         optRecvRemark1.Checked = False
         optRecvRemark2.Checked = False
+        optRecvRemark3.Checked = False
+        optRecvRemark4.Checked = False
         txtRecvRemark.Text = ""
     End Sub
 

@@ -91,27 +91,27 @@ Partial Public Class fmMain
             request.UseBinary = True
 
             Try
-            Using response As System.Net.FtpWebResponse = request.GetResponse()
-                Using responseStream As IO.Stream = response.GetResponseStream()
-                    Using writeStream As IO.FileStream = fi.OpenWrite()
-                        Try
-                            Dim buffer As Byte() = New Byte(2048 - 1) {}
-                            Dim readCount As Int32 = 0
-                            Do
-                                readCount = responseStream.Read(buffer, 0, buffer.Length)
-                                writeStream.Write(buffer, 0, readCount)
-                            Loop While readCount <> 0
-                            responseStream.Close()
-                            writeStream.Flush()
-                            writeStream.Close()
-                        Catch ex As Exception
-                            writeStream.Close()
-                            fi.Delete()
-                            IO.File.Move(PoVer, New_PoVer)
-                        End Try
+                Using response As System.Net.FtpWebResponse = request.GetResponse()
+                    Using responseStream As IO.Stream = response.GetResponseStream()
+                        Using writeStream As IO.FileStream = fi.OpenWrite()
+                            Try
+                                Dim buffer As Byte() = New Byte(2048 - 1) {}
+                                Dim readCount As Int32 = 0
+                                Do
+                                    readCount = responseStream.Read(buffer, 0, buffer.Length)
+                                    writeStream.Write(buffer, 0, readCount)
+                                Loop While readCount <> 0
+                                responseStream.Close()
+                                writeStream.Flush()
+                                writeStream.Close()
+                            Catch ex As Exception
+                                writeStream.Close()
+                                fi.Delete()
+                                IO.File.Move(PoVer, New_PoVer)
+                            End Try
+                        End Using
                     End Using
                 End Using
-            End Using
             Catch ex As Exception
                 IO.File.Move(PoVer, New_PoVer)
             End Try
@@ -386,6 +386,8 @@ Partial Public Class fmMain
                     lIouDate = FormatFS(lIouDate, gCalendar)
                 End If
                 goFC.SQL = "select recvdate , recvamt , remark ,paymode from recv_o where iouno = " & QuotStr(lSinNo, False) & _
+                           "    and recvdate >= " & goFC.QuotDate(lDateB) & _
+                           "    and recvdate <= " & goFC.QuotDate(lDateE) & _
                            " order by recvdate "
                 lrs1 = goFC.Execute("", 0)
                 Do Until lrs1.EOF

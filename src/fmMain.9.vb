@@ -251,6 +251,7 @@ ErrorHandler:
                    " where iouno = " & QuotStr(mEditRecv.IouNO, False)
         goFC.Execute("", 0)
         chkClearBill.Checked = False
+        mEditRecv.ClearBill = "N"
         lblNotPaid.Text = "0"
         lblClearDate.Text = ""
 

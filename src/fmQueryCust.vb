@@ -258,6 +258,12 @@ LErrors:
 
     End Sub
 
+    Private Sub cmdClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClear.Click
+        txtFindText.Text = ""
+        Me.lblMsg.Text = ""
+        Call InitForm()
+    End Sub
+
     Private Sub chkDispCust_CheckedChanged(sender As Object, e As EventArgs) Handles chkDispCust.CheckedChanged
         txtFindText.Text = ""
         chkCommonCust.Checked = False

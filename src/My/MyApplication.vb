@@ -11,7 +11,7 @@ Namespace My
             ClearFile(gERRFile, 512)
             gCorpName = "葆光系統"
             gCalendar = "yyyy-MM-dd"
-            gAmtFmt = "#,##0"
+            gAmtFmt = "#,##0.##"
             gDateSep = "-"
             ' End stops the process at once, so fmMain is never created when the database is
             ' unreachable.

@@ -3,12 +3,10 @@
 ' while TabPages keeps every page in the order they were added.
 Namespace C1.Win.C1Command
     Public Enum TabStyleEnum
-        [Default]
         Office2007
     End Enum
 
     Public Enum VisualStyle
-        Custom
         Office2007Blue
     End Enum
 
@@ -28,6 +26,27 @@ Namespace C1.Win.C1Command
             Get
                 Return mPages
             End Get
+        End Property
+
+        ''' <summary>Selects a page; a change raises SelectedIndexChanged, also before the control has a handle (Mono's TabControl raises it only with one).</summary>
+        Public Shadows Property SelectedTab As TabPage
+            Get
+                Return MyBase.SelectedTab
+            End Get
+            Set(ByVal value As TabPage)
+                Dim lOld As TabPage = MyBase.SelectedTab
+                MyBase.SelectedTab = value
+                If Not IsHandleCreated AndAlso MyBase.SelectedTab IsNot lOld Then OnSelectedIndexChanged(EventArgs.Empty)
+            End Set
+        End Property
+
+        Public Shadows Property SelectedIndex As Integer
+            Get
+                Return MyBase.SelectedIndex
+            End Get
+            Set(ByVal value As Integer)
+                SelectedTab = MyBase.TabPages(value)
+            End Set
         End Property
 
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit

@@ -9,8 +9,6 @@ Namespace C1.Win.C1Sizer
 
         Public Property ResizeFonts As Boolean
 
-        Public Sub New()
-        End Sub
         Public Sub New(ByVal container As System.ComponentModel.IContainer)
             container.Add(Me)
         End Sub

@@ -24,7 +24,7 @@ Public Class CustTests
 
     Public Sub TestQueryCust()
         Dim fm = NewMain("001")
-        Dim n(2) As Integer
+        Dim n(3) As Integer
         Answer(Sub(f)
                    Dim q = CType(f, fmQueryCust)
                    n(0) = q.fgList.Rows - 1
@@ -33,12 +33,16 @@ Public Class CustTests
                    q.txtFindText.Text = "04-2222"
                    Key(q.txtFindText, Keys.Enter)
                    n(2) = q.fgList.Rows - 1
+                   q.cmdClear.PerformClick()
+                   n(3) = If(q.txtFindText.Text = "", q.fgList.Rows - 1, -1)
+                   q.txtFindText.Text = "04-2222"
+                   Key(q.txtFindText, Keys.Enter)
                    q.fgList.Row = 1
                    q.chkCommonCust.Checked = True
                    q.cmdSelectCust.PerformClick()
                End Sub)
         Click(fm.cmdQueryCust)
-        Check(n(0) = 2 AndAlso n(1) = 4 AndAlso n(2) = 1, "own 2, all 4, found 1: " & String.Join(",", n))
+        Check(n(0) = 2 AndAlso n(1) = 4 AndAlso n(2) = 1 AndAlso n(3) = 4, "own 2, all 4, found 1, cleared 4: " & String.Join(",", n))
         Check(fm.tabPage.SelectedTab Is fm.tabCust AndAlso fm.txtCustSName.Text = "中港" AndAlso fm.lblCSales.Text = "台中門市" AndAlso fm.txtTel.Text = "04-2222-3333", "customer shown")
         Check(Not fm.cmdSaveCust.Visible, "no save for another salesperson")
         PickCust("04020001", True)
@@ -68,6 +72,11 @@ Public Class CustTests
         Click(fm.cmdSaveCust)
         Check(Count("cust where custno = '13010001'") = 1, "saved again by rno")
         Check(Rmt("select corpname from custdata where custname = '家樂福新竹店' and custno = '13010001'") = "家樂福", "new store row")
+        Check(Rmt("select custno from custdata where custname = '全聯中山店'") = "", "old store no longer linked")
+        fm = NewMain("001")
+        UI.Leave(fm.txtFindCust, "新竹")
+        Key(fm.txtFindCust, Keys.Enter)
+        Check(fm.txtCustNo.Text = "13010001" AndAlso fm.cboStoreName.Text = "家樂福新竹店", "reopened with the new store: " & fm.cboStoreName.Text)
     End Sub
 
     Public Sub TestSaveCustRules()

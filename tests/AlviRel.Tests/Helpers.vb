@@ -104,7 +104,7 @@ Public Module UI
 
     ''' <summary>A new main form logged in as the department, as the program opens it.</summary>
     Public Function NewMain(Optional deptNo As String = "001") As fmMain
-        Dim rs = goFC.Execute("select dscp, progcode from xxcode where codetype = 'SaleDept' and code = '" & deptNo & "'", 0)
+        Dim rs = goFC.RunCommand(goFC.NewCommand("select dscp, progcode from xxcode where codetype = 'SaleDept' and code = ?", deptNo))
         Global.AlviRel.My.MyProject.Application.DeptNo = deptNo
         Global.AlviRel.My.MyProject.Application.LoginPassword = rs("progcode")
         bmBase.gCustName = rs("dscp")
@@ -118,16 +118,20 @@ Public Module UI
         If Not ok Then Throw New Exception(what)
     End Sub
 
-    Public Function Scalar(sql As String) As String
-        Dim rs = goFC.Execute(sql, 0)
+    ''' <summary>The first field of the first row, "" when none; values given as parameters (?).</summary>
+    Public Function Scalar(sql As String, ParamArray values() As Object) As String
+        Dim rs = goFC.RunCommand(goFC.NewCommand(sql, values))
         Return If(rs.EOF, "", rs(0))
     End Function
 End Module
 
-''' <summary>Brings the test database back to the seed rows alone.</summary>
+''' <summary>Brings the test database and the remote customer base back to their seed rows alone.</summary>
 Public Module Db
     Public Sub Reset()
         goFC.Execute("truncate xxcode, xxaplog, xxparam, xxno, stk, supp_po, sin_po, sin_h, sin, sale_h, sale, sale_s, recv_i, recv_o, cust, deptcust, invoice, inve, invnobe restart identity", 0)
         goFC.Execute(IO.File.ReadAllText(App.Path & "\seed.sql"), 0)
+        Dim c As New FitsConnection(getIni(gINIFile, "DB", "RMT"))
+        c.Execute("drop table custdata;" & IO.File.ReadAllText(App.Path & "\custdata.sql"), 0)
+        c.Close()
     End Sub
 End Module

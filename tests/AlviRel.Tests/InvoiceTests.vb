@@ -177,7 +177,8 @@ Public Class InvoiceTests
         Check(Saw("發票金額:105"), "asked")
         Check(Scalar("select delmark from invoice") = "X", "marked void")
         Check(Scalar("select count(*) from xxaplog where logmsg = '發票號碼:ZZ00000007'") = "1", "logged")
-        Check(Sent("VOID\ZZ00000007.DEL") IsNot Nothing, "void file written")
+        Dim ls = Sent("VOID\ZZ00000007.DEL")
+        Check(ls IsNot Nothing AndAlso Math.Abs((CDate(Format(Now, "yyyy-MM-dd ") & ls.Split(","c)(2)) - Now).TotalMinutes) < 2, "void file written with the time of day: " & ls)
     End Sub
 
     Public Sub TestVoidRefusals()

@@ -80,9 +80,9 @@ Public Class OrderTests
         Check(UI.Scalar("select count(*) from sin_po") = "0", "nothing saved")
         Dim yymm = Format(Now, "yyMM")
         Check(NewOrder(fm, "2", "", "1") = "001-" & yymm & "-0001", "number shown")
-        Check(UI.Scalar("select count(*) from sin_po where spono = '001-" & yymm & "-0001' and deptno = '001'") = "2", "one line for each quantity")
+        Check(UI.Scalar("select count(*) from sin_po where spono = ? and deptno = '001'", "001-" & yymm & "-0001") = "2", "one line for each quantity")
         Check(UI.Scalar("select sum(qty * price) from sin_po") = "125", "lines with prices")
-        Check(UI.Scalar("select logmsg from xxaplog where remark = '001-" & yymm & "-0001'") = "台北門市庫存", "note with the remark")
+        Check(UI.Scalar("select logmsg from xxaplog where remark = ?", "001-" & yymm & "-0001") = "台北門市庫存", "note with the remark")
         Check(NewOrder(fm, "1") = "001-" & yymm & "-0002", "second order the next number")
     End Sub
 
@@ -97,10 +97,11 @@ Public Class OrderTests
         Check(fm.tabPage.SelectedTab Is fm.tabQuerySPO AndAlso fm.fgSPOList.Rows = 3 AndAlso fm.fgSPOList.TextMatrix(1, 0) = n1, "two orders listed")
         Check(fm.fgSPOList.TextMatrix(2, 0) = n2 AndAlso fm.fgSPOList.TextMatrix(2, 2) = "台北門市庫存", "order with its note")
         Check(fm.fgSPOItem.Rows = 2 AndAlso fm.fgSPOItem.TextMatrix(1, 2) = "全麥吐司", "first order's line with its name")
+        Check(fm.lblSPONo.Text = n1 AndAlso fm.txtSPODate.Text = Format(Now, "yyyy-MM-dd") AndAlso fm.txtSPORemark.Text = "台北門市庫存", "first order current: number, date, remark")
         fm.fgSPOList.Row = 2
         Check(fm.lblSPONo.Text = n2 AndAlso fm.fgSPOItem.Rows = 3 AndAlso fm.fgSPOItem.TextMatrix(2, 2) = "鮮奶", "chosen order's lines")
         Check(fm.cmdUpdSPO.Visible AndAlso fm.cmdDeleteSPO.Visible, "open order can be changed")
-        UI.Scalar("update sin_po set sinno = '001P-1' where spono = '" & n2 & "' and stkno = 'B2001'")
+        goFC.ExecuteParam("update sin_po set sinno = '001P-1' where spono = ? and stkno = 'B2001'", n2)
         fm.fgSPOList.Row = 1 : fm.fgSPOList.Row = 2
         Check(Not fm.cmdUpdSPO.Visible AndAlso Not fm.cmdDeleteSPO.Visible AndAlso fm.fgSPOItem.Editable = 0, "received order locked")
         Check(fm.fgSPOItem.TextMatrix(2, 7) = "001P-1", "receipt number shown")
@@ -110,13 +111,12 @@ Public Class OrderTests
         Dim fm = UI.NewMain("001")
         Dim n1 = NewOrder(fm, "2", "", "1")
         UI.Click(fm.cmdQuerySPO)
-        fm.fgSPOList.Row = 1
         UI.Click(fm.cmdUpdSPO)
         Check(fm.tabOrderSPO.Text = "修改叫貨單" AndAlso fm.fgSPO.TextMatrix(1, cQty) = "2", "order shown for update")
         Edit(fm.fgSPO, 1, cQty, "0") : Edit(fm.fgSPO, 2, cQty, "4")
         Dim rno = UI.Scalar("select rno from sin_po where stkno = 'B2001'")
         UI.Click(fm.cmdSaveSPO)
-        Check(Saw("修改訂貨單完成") AndAlso UI.Scalar("select count(*) from sin_po where spono = '" & n1 & "'") = "2", "same order updated")
+        Check(Saw("修改訂貨單完成") AndAlso UI.Scalar("select count(*) from sin_po where spono = ?", n1) = "2", "same order updated")
         Check(UI.Scalar("select count(*) from sin_po where stkno = 'A1001'") = "0", "line set to zero deleted")
         Check(UI.Scalar("select rno from sin_po where stkno = 'B2001'") = rno AndAlso UI.Scalar("select count(*) from xxaplog") = "1", "line kept by rno, one note")
         fm.fgSPOList.Row = 1
@@ -124,12 +124,12 @@ Public Class OrderTests
         fm.optCustOrder.Checked = True
         UI.Click(fm.cmdSaveSPO)
         Dim n2 = Format(Now, "001-yyMM-0002")
-        Check(Saw(n2) AndAlso UI.Scalar("select sum(qty) from sin_po where spono = '" & n2 & "'") = "5", "copy saved as a new order")
+        Check(Saw(n2) AndAlso UI.Scalar("select sum(qty) from sin_po where spono = ?", n2) = "5", "copy saved as a new order")
         UI.Click(fm.cmdQuerySPO)
         fm.fgSPOList.Row = 1
         Dlg.Press("cmdYes")
         UI.Click(fm.cmdDeleteSPO)
-        Check(Saw("是否要刪除此叫貨單:" & n1) AndAlso UI.Scalar("select count(*) from sin_po where spono = '" & n1 & "'") = "0", "order deleted")
+        Check(Saw("是否要刪除此叫貨單:" & n1) AndAlso UI.Scalar("select count(*) from sin_po where spono = ?", n1) = "0", "order deleted")
         Check(fm.fgSPOList.Rows = 2 AndAlso fm.fgSPOList.TextMatrix(1, 0) = n2, "the other order stays")
     End Sub
 

@@ -39,6 +39,7 @@ Public Class RecvTests
     Public Sub TestModeTotals()
         Sale(NewMain("002"), "04020001")
         Dim fm = NewMain()
+        Check(fm.tabPage.SelectedTab Is fm.tabMode AndAlso fm.lblIouTotalAmt.Text = "0" AndAlso fm.lblNRTotalAmt.Text = "0", "none of 001 right after login: " & fm.lblIouTotalAmt.Text & "/" & fm.lblNRTotalAmt.Text)
         Sale(fm)
         Sale(fm, "11010001")
         Check(fm.tabPage.SelectedTab Is fm.tabMode AndAlso fm.lblIouTotalAmt.Text = "126" AndAlso fm.lblNRTotalAmt.Text = "126", "open receivables of 001 after the sales: " & fm.lblIouTotalAmt.Text & "/" & fm.lblNRTotalAmt.Text)
@@ -48,6 +49,8 @@ Public Class RecvTests
         Pay(fm, "63")
         fm.tabPage.SelectedTab = fm.tabMode
         Check(fm.lblIouTotalAmt.Text = "63" AndAlso fm.lblNRTotalAmt.Text = "43", "after a partial and a full payment: " & fm.lblIouTotalAmt.Text & "/" & fm.lblNRTotalAmt.Text)
+        Dim f2 = NewMain()
+        Check(f2.lblIouTotalAmt.Text = "63" AndAlso f2.lblNRTotalAmt.Text = "43", "the same right after login: " & f2.lblIouTotalAmt.Text & "/" & f2.lblNRTotalAmt.Text)
         Check(fm.tabPage.TabPages.Count = 10 AndAlso Not fm.tabRECV.TabVisible AndAlso fm.tabPage.TabPages(9) Is fm.tabInvSetting AndAlso fm.tabInvSetting.TabVisible, "back on the mode tab the others are hidden by index, the last stays")
     End Sub
 
@@ -118,11 +121,14 @@ Public Class RecvTests
         Leave(fm.txtRecvDate, "2030-01-06")
         Leave(fm.txtRecvAmt, "30")
         UI.Click(fm.cmdAddRecvO)
-        Dim rno = Scalar("select rno from recv_o where iouno = '" & no & "' and recvamt = 30 and paymode = '4' and noteno = 'N99' and remark = '尾款' and deptno = '002' and recvdate = '2030-01-06'")
+        Dim rno = Scalar("select rno from recv_o where iouno = ? and recvamt = 30 and paymode = '4' and noteno = 'N99' and remark = '尾款' and deptno = '002' and recvdate = '2030-01-06'", no)
         Check(rno <> "" AndAlso fm.fgRecvO.TextMatrix(1, 4) = rno AndAlso fm.fgRecvO.TextMatrix(1, 1) = "支票" AndAlso fm.lblNotPaid.Text = "33", "saved and listed with its rno")
-        Check(Scalar("select paytype || noteno || duedate || paid from sale_h where sinno = '" & no & "'") = "支票N992030-03-01N", "sale_h pay type, note, due date")
+        Check(Scalar("select paytype || noteno || duedate || paid from sale_h where sinno = ?", no) = "支票N992030-03-01N", "sale_h pay type, note, due date")
+        fm.optRecvRemark3.Checked = True
         Pay(fm, "3", 4, "2030-01-07")
-        Check(Scalar("select paytype || noteno from sale_h where sinno = '" & no & "'") = "支票N99", "折讓 keeps the pay type")
+        Check(Scalar("select paytype || noteno from sale_h where sinno = ?", no) = "支票N99", "折讓 keeps the pay type")
+        fm.optRecvRemark3.Checked = True
+        Check(Scalar("select remark from recv_o where recvamt = 3") = "收款日期未定" AndAlso fm.txtRecvRemark.Text = "收款日期未定", "the same remark button again after a payment")
     End Sub
 
     Public Sub TestOverPaymentNo()
@@ -151,7 +157,7 @@ Public Class RecvTests
         fm.fgRecvO.Row = 2
         Dlg.Press("cmdNo")
         UI.Click(fm.cmdDeleteRecvO)
-        Check(Scalar("select count(*) from recv_o where iouno = '" & no & "'") = "2", "No keeps it")
+        Check(Scalar("select count(*) from recv_o where iouno = ?", no) = "2", "No keeps it")
         Dlg.Press("cmdYes")
         UI.Click(fm.cmdDeleteRecvO)
         Check(Scalar("select iouno || recvdate || specrmk from recv_o where recvamt = 20") = no & "XX2000-01-01原回收日:2030-01-07", "marked moved away")
@@ -168,6 +174,8 @@ Public Class RecvTests
         Query(fm)
         UI.Click(fm.cmdNotPaid)
         Check(Not fm.chkClearBill.Checked AndAlso Scalar("select clearbill || coalesce(cleardate::text, '-') from recv_i") = "N-" AndAlso Scalar("select paid || paytype || noteno from sale_h") = "N", "cmdNotPaid un-clears")
+        Pay(fm, "63", 0, "2030-01-10")
+        Check(Scalar("select clearbill || cleardate from recv_i") = "Y2030-01-10" AndAlso Scalar("select paid from sale_h") = "Y", "a full payment after it clears again")
     End Sub
 
     Public Sub TestFullPaymentClearsDeleteUnclears()

@@ -27,7 +27,7 @@ Public Class ReportTests
         Edit(fm.fgSPO, 4, 5, "5")
         fm.optDeptStock.Checked = True
         Click(fm.cmdSaveSPO)
-        Check(Scalar("select count(*) from recv_o where iouno = '" & S2 & "XX'") = "1" AndAlso Scalar("select count(*) from sin_po") = "2", "data made")
+        Check(Scalar("select count(*) from recv_o where iouno = ?", S2 & "XX") = "1" AndAlso Scalar("select count(*) from sin_po") = "2", "data made")
     End Sub
 
     ''' <summary>A sale of the customer: pairs of (row in the stock list, quantity), then the tax line.</summary>
@@ -96,8 +96,11 @@ Public Class ReportTests
                S1 & "|好日子|" & D & "|268|268|" & D & "|", S2 & "|晨光|" & D & "|95|50||")
     End Sub
 
+    ''' <summary>Also the rule: a payment outside the range is neither listed nor summed.</summary>
     Public Sub TestQueryC()
         MakeData()
+        goFC.ExecuteParam("insert into recv_o (iouno, deptno, recvdate, recvamt, paymode) values (?, '001', current_date + 1, 600, '1')", S2)
+        fm.txtQueryDateB.Text = D : fm.txtQueryDateE.Text = D
         Report(fm.cmdQueryC, "收款金額：318/",
                S1 & "|AB00000001|好日子|" & D & "|" & D & "|268|支票|A", S2 & "|AB00000002|晨光|" & D & "|" & D & "|50|現金|",
                "|||||||", "付款方式|金額||||||", "現金|50||||||", "支票|268||||||")

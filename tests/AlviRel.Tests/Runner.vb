@@ -16,7 +16,7 @@ Public Class Runner
         bmBase.gERRFile = IO.Path.GetTempPath & "AlviRel.Tests.ERR"
         bmBase.gCorpName = "葆光系統"
         bmBase.gCalendar = "yyyy-MM-dd"
-        bmBase.gAmtFmt = "#,##0"
+        bmBase.gAmtFmt = "#,##0.##"
         bmBase.gDateSep = "-"
         If Not Global.AlviRel.My.MyProject.Application.ConnetHost() Then
             Console.WriteLine("no test database")
@@ -24,6 +24,12 @@ Public Class Runner
             Return 1
         End If
         Dlg.Start()
+        ' A child process of UpdateTests only exits through the program, which ends the process.
+        If Environ("ALVIREL_CHILD_VER") <> "" Then
+            UpdateTests.ExitChild()
+            Console.WriteLine("0 passed, 1 failed")
+            Return 1
+        End If
         Dim nPass As Integer, nFail As Integer
         For Each t In GetType(Runner).Assembly.GetTypes()
             For Each m In t.GetMethods(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.DeclaredOnly)
@@ -32,8 +38,11 @@ Public Class Runner
                 Try
                     Db.Reset()
                     Dlg.Reset()
+                    IO.File.Delete(bmBase.gERRFile)
                     m.Invoke(If(m.IsStatic, Nothing, Activator.CreateInstance(t)), Nothing)
                     If Dlg.Unexpected <> "" Then Throw New Exception("unexpected dialog: " & Dlg.Unexpected)
+                    ' A handler's run-time error is logged (and ErrorProc's box answered OK): it fails the test.
+                    If IO.File.Exists(bmBase.gERRFile) Then Throw New Exception("error logged: " & IO.File.ReadAllText(bmBase.gERRFile))
                     nPass += 1
                     Console.WriteLine("PASS " & t.Name & "." & m.Name)
                 Catch ex As Exception

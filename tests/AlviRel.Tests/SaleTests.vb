@@ -124,6 +124,26 @@ Public Class SaleTests
         Check(Edit(fm, 2, 8, "150"), "cost editable for A2001")
     End Sub
 
+    ''' <summary>A price with decimals is shown as it is, so a quantity change on a picked or loaded line computes from it.</summary>
+    Public Sub TestPriceWithDecimals()
+        goFC.Execute("update stk set saleprice = 72.5 where stkno = 'A1002'", 0)
+        Dim fm = NewMain()
+        UI.Click(fm.cmdAddSale)
+        PickCust("06010001")
+        UI.Click(fm.cmdCust)
+        AddSTK(fm, "A1002")
+        Check(fm.fgSale.TextMatrix(1, 5) = "72.5" AndAlso Edit(fm, 1, 6, "3") AndAlso fm.fgSale.TextMatrix(1, 7) = "218", "picked: 72.5 x 3 = 217.5 rounds to 218")
+        UI.Click(fm.cmdAddTax)
+        UI.Click(fm.cmdSaveSale)
+        Dim no = fm.lblSInNo.Text
+        Query(fm)
+        UI.Click(fm.cmdUpdateSale)
+        Check(fm.fgSale.TextMatrix(1, 5) = "72.5" AndAlso Edit(fm, 1, 6, "2") AndAlso fm.fgSale.TextMatrix(1, 7) = "145", "loaded: 72.5 x 2 = " & fm.fgSale.TextMatrix(1, 7))
+        UI.Click(fm.cmdSaveSale)
+        Check(Scalar("select inamt from sale where sinno = ? and stkno = 'A1002'", no) = "145", "saved")
+        Check(Scalar("select iouamt from recv_i where iouno = ?", no) = Scalar("select sum(inamt) from sale where sinno = ?", no), "in the sale's total")
+    End Sub
+
     Public Sub TestTaxOnlyOnce()
         Dim fm = NewMain()
         UI.Click(fm.cmdAddSale)
@@ -146,10 +166,10 @@ Public Class SaleTests
         UI.Click(fm.cmdSaveSale)
         Dim no = fm.lblSInNo.Text
         Check(Saw("銷貨單存檔成功") AndAlso no = "001-" & Format(Now, "yyMMdd") & "-001", "saved with a number: " & no)
-        Check(Scalar("select count(*) from sale_h where sinno = '" & no & "' and suppno = '06010001' and sliptype = 'A' and paytype = '月結' and paid = 'N'") = "1", "sale_h")
-        Check(Scalar("select iouamt from recv_i where iouno = '" & no & "' and custno = '06010001'") = "1355", "recv_i of the total shown as 1,355")
-        Check(Scalar("select string_agg(itemno || stkno || ':' || cost || '/' || costamt, ',' order by itemno) from sale where sinno = '" & no & "'") = "1A1001:35/700,2B2001:55/55,3TAX:0/0", "lines with cost")
-        Check(Scalar("select count(*) from sale_s where suppno = '06010001' and sinno = '" & no & "'") = "3", "sale_s")
+        Check(Scalar("select count(*) from sale_h where sinno = ? and suppno = '06010001' and sliptype = 'A' and paytype = '月結' and paid = 'N'", no) = "1", "sale_h")
+        Check(Scalar("select iouamt from recv_i where iouno = ? and custno = '06010001'", no) = "1355", "recv_i of the total shown as 1,355")
+        Check(Scalar("select string_agg(itemno || stkno || ':' || cost || '/' || costamt, ',' order by itemno) from sale where sinno = ?", no) = "1A1001:35/700,2B2001:55/55,3TAX:0/0", "lines with cost")
+        Check(Scalar("select count(*) from sale_s where suppno = '06010001' and sinno = ?", no) = "3", "sale_s")
     End Sub
 
     Public Sub TestSaveRefused()
@@ -194,7 +214,7 @@ Public Class SaleTests
         PickCust("11010001") : UI.Click(fm.cmdSelectCust)
         Query(fm)
         Check(fm.lblMsg.Text.Contains("沒有銷貨單"), "unpaid of one customer")
-        goFC.Execute("insert into recv_o (iouno, recvamt) values ('" & no & "', 10)", 0)
+        goFC.ExecuteParam("insert into recv_o (iouno, recvamt) values (?, 10)", no)
         fm.txtSelectedCust.Tag = "" : Query(fm)
         Check(fm.lblSinNoQ.Text = no AndAlso Not fm.cmdUpdateSale.Visible AndAlso Not fm.cmdDeleteSale.Visible, "no update after a payment")
     End Sub
@@ -207,16 +227,16 @@ Public Class SaleTests
         fm.fgSale.Row = 1
         UI.Click(fm.cmdDeleteSTK)
         UI.Click(fm.cmdSaveSale)
-        Check(fm.lblSInNo.Text = no AndAlso Scalar("select string_agg(stkno, ',' order by itemno) from sale where sinno = '" & no & "'") = "B2001,TAX", "saved line deleted on save, number kept")
+        Check(fm.lblSInNo.Text = no AndAlso Scalar("select string_agg(stkno, ',' order by itemno) from sale where sinno = ?", no) = "B2001,TAX", "saved line deleted on save, number kept")
         Check(Scalar("select count(*) from sale_h") = "1", "same slip")
         Query(fm)
         UI.Click(fm.cmdCopySale)
         UI.Click(fm.cmdSaveSale)
-        Check(fm.lblSInNo.Text <> no AndAlso Scalar("select count(*) from sale where sinno = '" & fm.lblSInNo.Text & "'") = "2", "copied")
+        Check(fm.lblSInNo.Text <> no AndAlso Scalar("select count(*) from sale where sinno = ?", fm.lblSInNo.Text) = "2", "copied")
         Query(fm)
         Answer(Sub(f) Btn(f, "cmdYes").PerformClick())
         UI.Click(fm.cmdDeleteSale)
-        Check(Scalar("select count(*) from sale_h where sinno = '" & no & "'") & Scalar("select count(*) from sale where sinno = '" & no & "'") & Scalar("select count(*) from recv_i where iouno = '" & no & "'") = "000", "deleted")
+        Check(Scalar("select count(*) from sale_h where sinno = ?", no) & Scalar("select count(*) from sale where sinno = ?", no) & Scalar("select count(*) from recv_i where iouno = ?", no) = "000", "deleted")
     End Sub
 
     Public Sub TestUpdateInvNo()

@@ -2,7 +2,8 @@
 Public Class StartTests
     Public Sub TestConnectionFromIni()
         Check(Global.AlviRel.My.MyProject.Application.ConnetHost(), "connects through [DB] Host")
-        Check(goFC.Execute("select current_database() as db", 0)("db").StartsWith("FIBO_TEST"), "the test database from the ini")
+        Dim db = Text.RegularExpressions.Regex.Match(getIni(gINIFile, "DB", "Host"), "DATABASE=([^;]*)").Groups(1).Value
+        Check(db <> "" AndAlso Scalar("select current_database()") = db, "the database named in the ini")
     End Sub
 
     Public Sub TestLoginWrongThenRight()

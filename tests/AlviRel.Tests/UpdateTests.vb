@@ -41,7 +41,7 @@ Public Class UpdateTests
         For Each ls In IO.Directory.GetFiles(App.Path)
             IO.File.Copy(ls, IO.Path.Combine(lsCopy, IO.Path.GetFileName(ls)))
         Next
-        Dim psi As New ProcessStartInfo("mono", """" & lsCopy & "/AlviRel.Tests.exe"" UpdateTests.TestExitChild") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim psi As New ProcessStartInfo("mono", """" & lsCopy & "/AlviRel.Tests.exe""") With {.UseShellExecute = False, .RedirectStandardOutput = True}
         psi.EnvironmentVariables("ALVIREL_CHILD_VER") = ver
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Dim lsOut As New Text.StringBuilder
@@ -59,9 +59,8 @@ Public Class UpdateTests
         Return IO.File.ReadAllBytes(a).SequenceEqual(IO.File.ReadAllBytes(b))
     End Function
 
-    ''' <summary>Run only as the child process of ExitIn.</summary>
-    Public Sub TestExitChild()
-        If Environ("ALVIREL_CHILD_VER") = "" Then Return
+    ''' <summary>Run by the Runner only in the child process of ExitIn.</summary>
+    Public Shared Sub ExitChild()
         goFC.SetParamValue("AlviRel", Environ("ALVIREL_CHILD_VER"))
         Dim fm = NewMain("001")
         Press("cmdYes")
@@ -108,6 +107,8 @@ Public Class UpdateTests
             Dim lbOrig = IO.File.ReadAllBytes(App.Path & "/AlviRel.exe")
             Click(NewMain("001").cmdUpdateProg)
             Check(Saw("程式更新失敗") AndAlso IO.File.ReadAllBytes(App.Path & "/AlviRel.exe").SequenceEqual(lbOrig) AndAlso Not IO.File.Exists(App.Path & "/AlviRel_" & VerNo & ".exe"), "update: failed download puts the old program back")
+            Check(IO.File.ReadAllText(gERRFile).Contains("550"), "the failed download logged")
+            IO.File.Delete(gERRFile)
         Finally
             Done()
         End Try
