@@ -37,6 +37,8 @@ Partial Public Class fmMain
                     rs.Close()
                 End If
                 cboStoreType.Enabled = True
+                ' No type selected: the loaded pair is selected anew below, with its store list read again.
+                cboStoreType.SelectedIndex = -1
                 cboStoreName.Text = ""
                 cboStoreName.Tag = ""
                 cboStoreType.Tag = ""

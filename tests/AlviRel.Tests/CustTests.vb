@@ -73,7 +73,7 @@ Public Class CustTests
         Check(Count("cust where custno = '13010001'") = 1, "saved again by rno")
         Check(Rmt("select corpname from custdata where custname = '家樂福新竹店' and custno = '13010001'") = "家樂福", "new store row")
         Check(Rmt("select custno from custdata where custname = '全聯中山店'") = "", "old store no longer linked")
-        fm = NewMain("001")
+        fm.tabPage.SelectedTab = fm.tabMode
         UI.Leave(fm.txtFindCust, "新竹")
         Key(fm.txtFindCust, Keys.Enter)
         Check(fm.txtCustNo.Text = "13010001" AndAlso fm.cboStoreName.Text = "家樂福新竹店", "reopened with the new store: " & fm.cboStoreName.Text)
