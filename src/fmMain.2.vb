@@ -86,8 +86,7 @@ Partial Public Class fmMain
                 End If
             Next
 
-            ' Unchecking a button here fires optDeptStock_CheckedChanged, which overwrites
-            ' txtSPORemark.
+            ' Unchecking a button leaves txtSPORemark as it is.
             optCustOrder.Checked = False : optDeptStock.Checked = False
             With mSPOGrid
                 ' Keeps only the header row before filling.
@@ -340,9 +339,8 @@ Partial Public Class fmMain
 
 
     Private Sub optDeptStock_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles optDeptStock.CheckedChanged, optCustOrder.CheckedChanged
-        ' This fires on both checking and unchecking, so the remark takes the text of whichever
-        ' button raised the event last.
-        txtSPORemark.Text = TryCast(sender, RadioButton).Text
+        ' The remark takes a button's text only when that button becomes checked.
+        If TryCast(sender, RadioButton).Checked Then txtSPORemark.Text = TryCast(sender, RadioButton).Text
     End Sub
 
     ''' <summary>

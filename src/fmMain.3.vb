@@ -46,12 +46,11 @@ Partial Public Class fmMain
                     cboPayType.SelectedIndex = 0
                     Exit Sub
                 End If
-                ' If the customer number is blank or has no remote row, pay type falls back to the
-                ' first entry and the store boxes stay empty.
+                ' A new customer (blank number) starts with the first pay type. A saved customer with
+                ' no remote row keeps its pay type, and the store boxes stay empty.
                 cntRMT.SQL = "Select  rno , CorpName , custname from CustData where custno = " & QuotStr(txtCustNo.Text, False)
                 rs = cntRMT.Execute("", iRet)
                 If rs.EOF Then
-                    cboPayType.SelectedIndex = 0
                     rs.Close()
                     Exit Sub
                 End If
@@ -286,12 +285,9 @@ Partial Public Class fmMain
                 rs.MoveNext()
             End While
         End With
-        ' The first listed order becomes the current order: its lines, number, date and remark.
+        ' The first listed order becomes the list's current row, which loads and highlights it.
         If mSPOListGrid.Rows > 1 Then
-            QuerySPODetail(mSPOListGrid.Item(1, "spono"))
-            txtSPODate.Text = mSPOListGrid.Item(1, "spodate")
-            txtSPORemark.Text = mSPOListGrid.Item(1, "remark")
-            lblSPONo.Text = mSPOListGrid.Item(1, "spono")
+            mSPOListGrid.Row = 1
         End If
         mSPOListGrid.AutoSize(0, -1)
         tabQuerySPO.TabVisible = True

@@ -77,6 +77,17 @@ Public Class CustTests
         UI.Leave(fm.txtFindCust, "新竹")
         Key(fm.txtFindCust, Keys.Enter)
         Check(fm.txtCustNo.Text = "13010001" AndAlso fm.cboStoreName.Text = "家樂福新竹店", "reopened with the new store: " & fm.cboStoreName.Text)
+        fm.tabPage.SelectedTab = fm.tabMode
+        Click(fm.cmdNewCust)
+        Check(fm.cboPayType.SelectedIndex = 0, "a new customer starts with the first pay type")
+        fm.txtCustName.Text = "青山茶行" : fm.txtCustSName.Text = "青山" : fm.txtCustNo.Text = "08010001"
+        fm.cboPayType.Text = "月結"
+        Click(fm.cmdSaveCust)
+        fm.tabPage.SelectedTab = fm.tabMode
+        UI.Leave(fm.txtFindCust, "青山")
+        Key(fm.txtFindCust, Keys.Enter)
+        Click(fm.cmdSaveCust)
+        Check(fm.cboPayType.Text = "月結" AndAlso Scalar("select paytype from cust where custno = '08010001'") = "月結", "no store link: pay type kept on reopen and save")
     End Sub
 
     Public Sub TestSaveCustRules()

@@ -126,7 +126,11 @@ Public Class OrderTests
         Dim n2 = Format(Now, "001-yyMM-0002")
         Check(Saw(n2) AndAlso UI.Scalar("select sum(qty) from sin_po where spono = ?", n2) = "5", "copy saved as a new order")
         UI.Click(fm.cmdQuerySPO)
-        fm.fgSPOList.Row = 1
+        UI.Click(fm.cmdUpdSPO)
+        Check(fm.lblSPONo.Text = n1 AndAlso fm.txtSPORemark.Text = "台北門市庫存", "update keeps the order's remark, not the last button's")
+        UI.Click(fm.cmdSaveSPO)
+        Check(UI.Scalar("select logmsg from xxaplog where remark = ?", n1) = "台北門市庫存", "note kept")
+        UI.Click(fm.cmdQuerySPO)
         Dlg.Press("cmdYes")
         UI.Click(fm.cmdDeleteSPO)
         Check(Saw("是否要刪除此叫貨單:" & n1) AndAlso UI.Scalar("select count(*) from sin_po where spono = ?", n1) = "0", "order deleted")
