@@ -5,9 +5,9 @@ Option Strict On
 Public Class SUPP_PO
     Inherits FitsData
     ''' <summary>
-    ''' Holds "True" or "False" as text. Only the recordset constructor sets it.
+    ''' Holds "True" or "False" as text: "False" until the recordset constructor sets it.
     ''' </summary>
-    Private _fixedPrice As String
+    Private _fixedPrice As String = CStr(False)
     Public Sub New()
         MyBase.New("SUPP_PO")
     End Sub

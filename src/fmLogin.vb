@@ -28,7 +28,7 @@ Public Class fmLogin
             cboDept.ValueMember = "code"
 
         Catch ex As Exception
-
+            ErrorProc("fmLogin.InitForm")
         End Try
     End Sub
 
@@ -43,6 +43,7 @@ Public Class fmLogin
 
     Private Sub cmdLogin_Click(sender As System.Object, e As System.EventArgs) Handles cmdLogin.Click
         Dim i As Integer = cboDept.SelectedIndex
+        If i < 0 Then Exit Sub
         Dim lo As xxCODE = mDeptList.Item(i)
         Dim lPwd As String = lo.ProgCode
 

@@ -111,16 +111,19 @@ Partial Public Class fmMain
         End If
         mSPO.SYSFlag = "ALVIREL"
         With mSPOGrid
-            ' Grid row r pairs with mSTKList(r - 1), so grid rows must stay in list order. The
-            ' single mSPO object is reused, and each row overwrites its fields before saving.
+            ' Each row's stock finds its list entry by stock number. A row that a copy or update
+            ' appended for stock not in the list takes its supplier from supp_po. The single mSPO
+            ' object is reused, and each row overwrites its fields before saving.
             For lngR = 1 To .LastRow
                 mSPO.Qty = ValFS(.Item(lngR, "Qty"))
                 mSPO.Remark = .Item(lngR, "remark")
-                mSPO.STKNo = mSTKList(lngR - 1).STKNo
-                mSPO.SuppNo = mSTKList(lngR - 1).SuppNo
+                Dim lSupp As SUPP_PO = Nothing
+                If Not mSTKDict.TryGetValue(.Item(lngR, "STKNo"), lSupp) Then lSupp = New SUPP_PO(goFC.RunCommand(goFC.NewCommand("select suppno from supp_po where stkno = ? order by filedate desc", .Item(lngR, "STKNo"))))
+                mSPO.STKNo = .Item(lngR, "STKNo")
+                mSPO.SuppNo = lSupp.SuppNo
                 ' The list's PO price takes priority. The typed grid price is used only when the
                 ' list price is zero.
-                mSPO.Price = ValFS(mSTKList(lngR - 1).POPrice)
+                mSPO.Price = ValFS(lSupp.POPrice)
                 If mSPO.Price = 0 Then
                     mSPO.Price = ValFS(.Item(lngR, "price"))
                 End If
@@ -255,11 +258,11 @@ Partial Public Class fmMain
         End If
 
         With goFC
-            .SQL = "select distinct spono , spodate  from sin_po " & _
+            .SQL = "select spono , spodate , max(remark) as remark from sin_po " & _
                        " where spodate >=" & goFC.QuotDate(strBDATE) & _
                        "     and spodate <= " & goFC.QuotDate(strEDATE) & _
                        "     and deptno = " & QuotStr(My.Application.DeptNo, False) & _
-                       " order by spono , spodate "
+                       " group by spono , spodate order by spono , spodate "
             rs = .Execute
             mSPOListGrid.Rows = 1
             rsL = Nothing
@@ -503,6 +506,7 @@ ExitSub:
             Next
             lblSPO_TotalAmt.Text = FormatFS(decTAmt, "#,##0")
         Catch ex As Exception
+            ErrorProc("CopySPO")
         End Try
     End Sub
 

@@ -83,14 +83,14 @@ Partial Public Class fmMain
             End If
             IO.File.Move(New_PoVer, PoVer)
 
-            Dim fi As New System.IO.FileInfo(New_PoVer)
-            Dim url As String = "ftp://" & FTPHost() & "/AlviRel.exe"
-            Dim request As System.Net.FtpWebRequest = Net.WebRequest.Create(url)
-            request.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
-            request.Method = System.Net.WebRequestMethods.Ftp.DownloadFile
-            request.UseBinary = True
-
             Try
+                Dim fi As New System.IO.FileInfo(New_PoVer)
+                Dim url As String = "ftp://" & FTPHost() & "/AlviRel.exe"
+                Dim request As System.Net.FtpWebRequest = Net.WebRequest.Create(url)
+                request.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
+                request.Method = System.Net.WebRequestMethods.Ftp.DownloadFile
+                request.UseBinary = True
+
                 Using response As System.Net.FtpWebResponse = request.GetResponse()
                     Using responseStream As IO.Stream = response.GetResponseStream()
                         Using writeStream As IO.FileStream = fi.OpenWrite()

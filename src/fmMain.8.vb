@@ -414,8 +414,9 @@ ErrorHandler:
             Case "price"
                 '第一行是固定的
                 If e.Row > 0 Then
-                    ' Grid row r maps to mSTKList(r − 1), because row 0 is the header.
-                    If mSTKList(e.Row - 1).FixedPrice Then
+                    ' Grid row r maps to mSTKList(r − 1), because row 0 is the header. A row that a
+                    ' copy or update appended past the list (stock no longer listed) takes any price.
+                    If e.Row <= mSTKList.Count AndAlso mSTKList(e.Row - 1).FixedPrice Then
                         sMsg = "此物料不可變更單價"
                         Call DisplblMsg(Me.lblMsg, sMsg)
                         e.Cancel = True
@@ -530,7 +531,7 @@ ErrorHandler:
         sMsg = "共有" & cnt & "叫貨記錄,要轉成進貨單嗎?"
         If Not frmMsg.ShowMsg(sMsg, App.Title, True) Then GoTo NormalExit
 
-        Me.Enabled = True
+        Me.Enabled = False
 
         'Lock
         goFC.SQL = _

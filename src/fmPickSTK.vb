@@ -114,6 +114,8 @@ Public Class fmPickSTK
                 mGrid.RowHidden(lcRow) = True
             End If
         Next
+        ' A current row that the filter hides is left for the header, so none is picked.
+        If mGrid.Row > 0 AndAlso mGrid.RowHidden(mGrid.Row) Then mGrid.Row = 0
         ' Clearing the text raises TextChanged, and FindSTK then stops on the empty text.
         txtFindText.Text = ""
     End Sub

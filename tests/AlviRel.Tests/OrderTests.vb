@@ -105,6 +105,10 @@ Public Class OrderTests
         fm.fgSPOList.Row = 1 : fm.fgSPOList.Row = 2
         Check(Not fm.cmdUpdSPO.Visible AndAlso Not fm.cmdDeleteSPO.Visible AndAlso fm.fgSPOItem.Editable = 0, "received order locked")
         Check(fm.fgSPOItem.TextMatrix(2, 7) = "001P-1", "receipt number shown")
+        goFC.ExecuteParam("delete from xxaplog where remark = ?", n1)
+        goFC.ExecuteParam("update sin_po set remark = '急件' where spono = ?", n1)
+        UI.Click(fm.cmdQuerySPO)
+        Check(fm.fgSPOList.TextMatrix(1, 2) = "急件", "an order without a note shows its own remark")
     End Sub
 
     Public Sub TestUpdateCopyDeleteOrder()
@@ -135,6 +139,23 @@ Public Class OrderTests
         UI.Click(fm.cmdDeleteSPO)
         Check(Saw("是否要刪除此叫貨單:" & n1) AndAlso UI.Scalar("select count(*) from sin_po where spono = ?", n1) = "0", "order deleted")
         Check(fm.fgSPOList.Rows = 2 AndAlso fm.fgSPOList.TextMatrix(1, 0) = n2, "the other order stays")
+    End Sub
+
+    Public Sub TestUpdateCopyUnlistedStock()
+        Dim n1 = NewOrder(UI.NewMain("001"), "2", "", "1")
+        goFC.Execute("update supp_po set bestbuy = 'N' where stkno = 'B2001'", 0)
+        Dim fm = UI.NewMain("001")
+        UI.Click(fm.cmdQuerySPO)
+        UI.Click(fm.cmdUpdSPO)
+        Check(fm.fgSPO.Rows = 5 AndAlso fm.fgSPO.TextMatrix(4, 0) = "B2001", "line of a stock no longer listed appended")
+        Check(Edit(fm.fgSPO, 4, cPrice, "50") AndAlso Edit(fm.fgSPO, 4, cQty, "3"), "its price and quantity typed")
+        UI.Click(fm.cmdSaveSPO)
+        Dim lsLines = "select string_agg(stkno || suppno || qty::int || '@' || price::int, ',' order by stkno) from sin_po where spono = ?"
+        Check(UI.Scalar(lsLines, n1) = "A1001S012@35,B2001S023@50", "saved with each line's own stock and supplier")
+        UI.Click(fm.cmdCopySPO)
+        fm.optCustOrder.Checked = True
+        UI.Click(fm.cmdSaveSPO)
+        Check(UI.Scalar(lsLines, Format(Now, "001-yyMM-0002")) = "A1001S012@35,B2001S023@50", "copy saved the same lines")
     End Sub
 
     Public Sub TestExportSale()

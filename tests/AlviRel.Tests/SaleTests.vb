@@ -95,6 +95,17 @@ Public Class SaleTests
                End Sub)
         UI.Click(fm.cmdAddSTK)
         Check(fm.fgSale.TextMatrix(1, 1) = "B2002" AndAlso fm.fgSale.TextMatrix(1, 5) = "30" AndAlso fm.fgSale.TextMatrix(1, 6) = "1", "item of the category, F3 finds the next")
+        Dim lsMsg = ""
+        Answer(Sub(f)
+                   Dim p = CType(f, fmPickSTK)
+                   p.fgList.Row = 1
+                   p.cboLType.SelectedItem = "飲料"
+                   p.cmdSelectSTK.PerformClick()
+                   lsMsg = p.lblMsg.Text
+                   p.cmdExit.PerformClick()
+               End Sub)
+        UI.Click(fm.cmdAddSTK)
+        Check(lsMsg = "請先選擇一筆物料!" AndAlso fm.fgSale.Rows = 2, "a row the category hides is not picked")
         AddSTK(fm, "A1001")
         Check(fm.lblTotalAmt.Text = "90", "total of the lines")
         goFC.Execute("insert into sale_s (suppno, stkno) values ('06010001', 'A1002')", 0)

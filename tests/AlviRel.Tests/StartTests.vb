@@ -10,6 +10,8 @@ Public Class StartTests
         Dim lf As New fmLogin
         Answer(Sub(f)
                    Dim l = CType(f, fmLogin)
+                   l.cboDept.SelectedIndex = -1
+                   l.cmdLogin.PerformClick()
                    l.cboDept.SelectedValue = "001"
                    l.txtPassword.Text = "999"
                    l.cmdLogin.PerformClick()

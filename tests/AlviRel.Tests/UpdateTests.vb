@@ -108,6 +108,10 @@ Public Class UpdateTests
             Click(NewMain("001").cmdUpdateProg)
             Check(Saw("程式更新失敗") AndAlso IO.File.ReadAllBytes(App.Path & "/AlviRel.exe").SequenceEqual(lbOrig) AndAlso Not IO.File.Exists(App.Path & "/AlviRel_" & VerNo & ".exe"), "update: failed download puts the old program back")
             Check(IO.File.ReadAllText(gERRFile).Contains("550"), "the failed download logged")
+            putIni(gINIFile, "FTP", "Host", "bad host")
+            lsCopy = ExitIn("R999999")
+            Check(Same(lsCopy & "/AlviRel.Tests.exe", App.Path & "/AlviRel.Tests.exe"), "exit: a host that is no address puts the old program back")
+            IO.Directory.Delete(lsCopy, True)
             IO.File.Delete(gERRFile)
         Finally
             Done()
