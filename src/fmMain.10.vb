@@ -507,7 +507,7 @@ Err_Handler:
                     GoTo Exit_Handler
                 End If
             Else
-                My.Computer.FileSystem.RenameDirectory(msInvE_Dir, "InvE_" & FormatFS(Date.Now, "yyyyMMddHHmm"))
+                My.Computer.FileSystem.RenameDirectory(msInvE_Dir, "InvE_" & FormatFS(Date.Now, "yyyyMMddHHmmss"))
                 If Not MakeDirPath(msInvE_Dir) Then
                     sMsg = _T("無法建立資料夾:") & msInvE_Dir
                     frmMsg.ShowMsg(sMsg)

@@ -62,7 +62,7 @@ Partial Public Class fmMain
                 cboStoreType.Tag = rs("CorpName") & ""
                 rs.Close()
             Catch ex As Exception
-
+                ErrorProc("tabPage_SelectedIndexChanged")
             End Try
         Else
             If Not cntRMT Is Nothing Then

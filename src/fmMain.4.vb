@@ -48,14 +48,14 @@ Partial Public Class fmMain
         End If
 
 
-        Me.Enabled = True
+        Me.Enabled = False
 
 
         Dim bNameChanged As Boolean = False, sOldCustSName As String = ""
 
         ' The old short name must be taken here. The loop below overwrites mEditCust from the
-        ' controls.
-        If mEditCust.CustSName <> txtCustSName.Text.Trim Then
+        ' controls. A new customer has no old short name, so nothing is renamed.
+        If mEditCust.CustSName <> "" AndAlso mEditCust.CustSName <> txtCustSName.Text.Trim Then
             sOldCustSName = mEditCust.CustSName
             bNameChanged = True
         End If
@@ -351,9 +351,8 @@ ErrorHnd:
                 '常用客戶
                 Dim sSaleNO As String = ""
 
-                ' F3 lists every deptcust row, with no department filter.
-                goFC.SQL = "select custno , custname from deptcust order by custno "
-                Dim rs As FitsRS = goFC.Execute("", 0)
+                ' F3 lists the deptcust rows of this department.
+                Dim rs As FitsRS = goFC.RunCommand(goFC.NewCommand("select custno , custname from deptcust where deptno = ? order by custno ", My.Application.DeptNo))
                 If Not rs.EOF Then
 
                     If (fmCombo.SelectItem(sSaleNO, rs, "常用客戶選單")) Then

@@ -38,6 +38,7 @@ Partial Public Class fmMain
             ' Re-enables the form if any step above throws, since the normal path re-enables only
             ' at the end.
             Me.Enabled = True
+            ErrorProc("cmdUpdateSale_Click")
         End Try
     End Sub
 
@@ -53,7 +54,9 @@ Partial Public Class fmMain
 
             Me.Enabled = False
 
-            ' The receivable header and both sale tables are deleted by the same sale number.
+            ' The receivable header and both sale tables are deleted by the same sale number, all
+            ' three or, when one fails, none.
+            goFC.Execute("begin", 0)
             goFC.SQL = "delete from recv_i where IouNO = " & QuotStr(pSINNo, False)
             goFC.Execute("", 0)
             DoEvents()
@@ -64,12 +67,15 @@ Partial Public Class fmMain
 
             goFC.SQL = "delete from sale_h where sinno = " & QuotStr(pSINNo, False)
             goFC.Execute("", 0)
+            goFC.Execute("commit", 0)
             DoEvents()
 
             Me.Enabled = True
 
         Catch ex As Exception
+            goFC.Execute("rollback", 0)
             Me.Enabled = True
+            ErrorProc("cmdDeleteSale_Click")
         End Try
     End Sub
 
@@ -150,6 +156,7 @@ Partial Public Class fmMain
                 GetRecv(mRecvIGrid(1, "iouNo"))
             End If
         Catch ex As Exception
+            ErrorProc("cmdQueryRecv_Click")
         End Try
 
     End Sub
@@ -357,6 +364,9 @@ ErrorHandler:
         End If
 
         If Not pRecvO.AddNew(goFC) Then
+            ' Not saved: out of the list again, and out of the amount left that CheckRecvAmt showed.
+            mEditRecvItems.RemoveAt(mEditRecvItems.Count - 1)
+            lblNotPaid.Text = FormatFS(ValFS(lblNotPaid.Text) + pRecvO.RecvAmt, gAmtFmt)
             DisplblMsg(lblMsg, "新增收款記錄失敗", 0)
             GoTo ReleaseResource
         End If

@@ -164,7 +164,7 @@ Public Class fmQueryCust
             ' Setting OK closes the dialog and lets PickCust continue.
             Me.DialogResult = Windows.Forms.DialogResult.OK
         Catch ex As Exception
-
+            Call bmBase.ErrorProc("cmdSelectCust_Click")
         End Try
     End Sub
 
@@ -241,7 +241,11 @@ LErrors:
         End If
     End Sub
 
-    Private Sub fmQueryCust_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    ''' <summary>
+    ''' Once, when the dialog first shows: not again when it becomes active after another window
+    ''' or a message box, which would move the chosen row and empty the search text.
+    ''' </summary>
+    Private Sub fmQueryCust_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         txtFindText.Focus()
         mGrid.Row = 1

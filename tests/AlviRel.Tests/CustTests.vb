@@ -45,6 +45,15 @@ Public Class CustTests
         Check(n(0) = 2 AndAlso n(1) = 4 AndAlso n(2) = 1 AndAlso n(3) = 4, "own 2, all 4, found 1, cleared 4: " & String.Join(",", n))
         Check(fm.tabPage.SelectedTab Is fm.tabCust AndAlso fm.txtCustSName.Text = "中港" AndAlso fm.lblCSales.Text = "台中門市" AndAlso fm.txtTel.Text = "04-2222-3333", "customer shown")
         Check(Not fm.cmdSaveCust.Visible, "no save for another salesperson")
+        Answer(Sub(f)
+                   Dim q = CType(f, fmQueryCust)
+                   q.chkDispCust.Checked = True
+                   q.fgList.Row = 3
+                   GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(q, {EventArgs.Empty})
+                   q.cmdSelectCust.PerformClick()
+               End Sub)
+        Click(fm.cmdQueryCust)
+        Check(fm.txtCustSName.Text = "晨光", "the chosen row kept when the dialog is active again: " & fm.txtCustSName.Text)
         PickCust("04020001", True)
         Click(fm.cmdQueryCust)
         Check(Count("deptcust where deptno = '001' and custno = '04020001'") = 1, "common customer added once")
@@ -54,6 +63,7 @@ Public Class CustTests
     End Sub
 
     Public Sub TestNewCustAndStoreLink()
+        goFC.ExecuteParam("insert into recv_i (deptno, custno) values ('001', '99990001')")
         Dim fm = NewMain("001")
         PickCust("04020001")
         Click(fm.cmdQueryCust)
@@ -67,6 +77,7 @@ Public Class CustTests
         Click(fm.cmdSaveCust)
         Check(Scalar("select csales from cust where custno = '13010001' and custsname = '新竹'") = "台北門市", "saved new")
         Check(Rmt("select custno from custdata where custname = '全聯中山店'") = "13010001", "store linked")
+        Check(Scalar("select custname from recv_i where custno = '99990001'") = "", "a new customer renames no blank names")
         fm.cboStoreType.SelectedItem = "家樂福"
         fm.cboStoreName.Text = "家樂福新竹店"
         Click(fm.cmdSaveCust)

@@ -129,6 +129,17 @@ Public Class RecvTests
         Check(Scalar("select paytype || noteno from sale_h where sinno = ?", no) = "支票N99", "折讓 keeps the pay type")
         fm.optRecvRemark3.Checked = True
         Check(Scalar("select remark from recv_o where recvamt = 3") = "收款日期未定" AndAlso fm.txtRecvRemark.Text = "收款日期未定", "the same remark button again after a payment")
+        goFC.Execute("alter table recv_o add constraint refused check (recvamt <> 7)", 0)
+        Try
+            Pay(fm, "7", 0, "2030-01-08")
+        Finally
+            goFC.Execute("alter table recv_o drop constraint refused", 0)
+            IO.File.Delete(gERRFile)
+        End Try
+        Check(fm.lblMsg.Text.Contains("新增收款記錄失敗") AndAlso fm.lblNotPaid.Text = "30", "a payment not saved is not counted: " & fm.lblNotPaid.Text)
+        Pay(fm, "2", 0, "2030-01-08")
+        fm.fgRecvO.Row = 3
+        Check(fm.lblNotPaid.Text = "28" AndAlso fm.txtRecvAmt.Text = "2", "the next payment counted and shown in its row: " & fm.lblNotPaid.Text & "/" & fm.txtRecvAmt.Text)
     End Sub
 
     Public Sub TestOverPaymentNo()

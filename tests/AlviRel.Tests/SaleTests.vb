@@ -245,6 +245,15 @@ Public Class SaleTests
         UI.Click(fm.cmdSaveSale)
         Check(fm.lblSInNo.Text <> no AndAlso Scalar("select count(*) from sale where sinno = ?", fm.lblSInNo.Text) = "2", "copied")
         Query(fm)
+        goFC.Execute("alter table sale rename to sale_off", 0)
+        Try
+            Dlg.Press("cmdYes")
+            UI.Click(fm.cmdDeleteSale)
+        Finally
+            goFC.Execute("alter table sale_off rename to sale", 0)
+            IO.File.Delete(gERRFile)
+        End Try
+        Check(Saw("cmdDeleteSale_Click") AndAlso Scalar("select count(*) from recv_i where iouno = ?", no) = "1", "a delete that fails deletes nothing, and says so")
         Answer(Sub(f) Btn(f, "cmdYes").PerformClick())
         UI.Click(fm.cmdDeleteSale)
         Check(Scalar("select count(*) from sale_h where sinno = ?", no) & Scalar("select count(*) from sale where sinno = ?", no) & Scalar("select count(*) from recv_i where iouno = ?", no) = "000", "deleted")
