@@ -1,4 +1,4 @@
-''' <summary>Jobs 3 and 23 to 27: customers, common customers, a customer's item order, the remote customer base, the password.</summary>
+''' <summary>Customers, common customers, a customer's item order, the remote customer base, the password.</summary>
 Public Class CustTests
     ''' <summary>Answers the next fmQueryCust: all customers shown, the row of custNo chosen.</summary>
     Private Sub PickCust(custNo As String, Optional common As Boolean = False)

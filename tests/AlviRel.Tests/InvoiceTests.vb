@@ -1,4 +1,4 @@
-''' <summary>Jobs 30-35: invoice printer settings, test print, number batches, issuing and voiding invoices.</summary>
+''' <summary>Invoice printer settings, test print, number batches, issuing and voiding invoices.</summary>
 Public Class InvoiceTests
     Private ReadOnly InvDir As String = IO.Path.Combine(App.Path, "InvE")
     Private ReadOnly Port As String = IO.Path.Combine(App.Path, "port.txt")
@@ -17,7 +17,7 @@ Public Class InvoiceTests
                End Sub)
     End Sub
 
-    ''' <summary>The state after jobs 30 and 31: printer type and port chosen, invoice folders made.</summary>
+    ''' <summary>The state after the printer setup: printer type and port chosen, invoice folders made.</summary>
     Private Function Ready(dept As String) As fmMain
         Dim fm = NewMain(dept)
         fm.txtInvPrintType.Text = "T70E2"

@@ -1,4 +1,4 @@
-''' <summary>Jobs 7 to 12: store orders to head office, through fmMain.</summary>
+''' <summary>Store orders to head office, through fmMain.</summary>
 Public Class OrderTests
     ' fgSPO columns: STKNo|STKName|Unit|Spec|Price|Qty|Remark|SPONo|RNO; rows 1-4: A1001 A1002 B2001 B2002.
     Const cPrice = 4, cQty = 5
@@ -103,7 +103,7 @@ Public Class OrderTests
         Check(fm.cmdUpdSPO.Visible AndAlso fm.cmdDeleteSPO.Visible, "open order can be changed")
         goFC.ExecuteParam("update sin_po set sinno = '001P-1' where spono = ? and stkno = 'B2001'", n2)
         fm.fgSPOList.Row = 1 : fm.fgSPOList.Row = 2
-        Check(Not fm.cmdUpdSPO.Visible AndAlso Not fm.cmdDeleteSPO.Visible AndAlso fm.fgSPOItem.Editable = 0, "received order locked")
+        Check(Not fm.cmdUpdSPO.Visible AndAlso Not fm.cmdDeleteSPO.Visible AndAlso fm.fgSPOItem.Editable = C1.Win.C1FlexGrid.Classic.EditableSettings.flexEDNone, "received order locked")
         Check(fm.fgSPOItem.TextMatrix(2, 7) = "001P-1", "receipt number shown")
         goFC.ExecuteParam("delete from xxaplog where remark = ?", n1)
         goFC.ExecuteParam("update sin_po set remark = '急件' where spono = ?", n1)

@@ -1,4 +1,4 @@
-''' <summary>Jobs 4 and 20 to 22: receivables of saved sales, their payments and the mode-tab totals.</summary>
+''' <summary>Receivables of saved sales, their payments and the mode-tab totals.</summary>
 Public Class RecvTests
     ''' <summary>Saves through the sale screens a slip of the customer with one A1001 line and the tax (63); its number.</summary>
     Private Shared Function Sale(fm As fmMain, Optional custNo As String = "06010001", Optional sinDate As String = "") As String

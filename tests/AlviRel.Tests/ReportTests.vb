@@ -1,6 +1,6 @@
 Imports C1.Win.C1FlexGrid.Classic
 
-''' <summary>Jobs 28 and 29: reports A to I and the CSV file, on data made through fmMain's own handlers.</summary>
+''' <summary>Reports A to I and the CSV file, on data made through fmMain's own handlers.</summary>
 Public Class ReportTests
     Private fm As fmMain
     Private D, S1, S2 As String

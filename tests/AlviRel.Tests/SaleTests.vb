@@ -1,4 +1,4 @@
-''' <summary>Jobs 13 to 19: sales slips, their lines, save, query, update, copy, delete, invoice number, receivable.</summary>
+''' <summary>Sales slips, their lines, save, query, update, copy, delete, invoice number, receivable.</summary>
 Public Class SaleTests
     ''' <summary>Answers the next fmCombo by its button showing the text.</summary>
     Private Shared Sub Pick(text As String)
@@ -265,7 +265,7 @@ Public Class SaleTests
         Query(fm)
         Answer(Sub(f)
                    f.Controls.OfType(Of TextBox).First().Text = "AB12345678"
-                   CType(f.AcceptButton, Button).PerformClick()
+                   f.AcceptButton.PerformClick()
                End Sub)
         Dlg.Press("cmdYes")
         UI.Click(fm.cmdUpdateInvNo)

@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 and 2: the connection from the ini and the login.</summary>
+''' <summary>The connection from the ini and the login.</summary>
 Public Class StartTests
     Public Sub TestConnectionFromIni()
         Check(Global.AlviRel.My.MyProject.Application.ConnetHost(), "connects through [DB] Host")

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 5 and 6: the program update on exit and on demand, against an FTP server (pyftpdlib) the
+''' The program update on exit and on demand, against an FTP server (pyftpdlib) the
 ''' test starts on a free port. cmdExit ends the process, so it runs in a child test process from a
 ''' copy of this folder; there the program file is AlviRel.Tests.exe (App.EXEName).
 ''' </summary>
