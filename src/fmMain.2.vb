@@ -298,9 +298,9 @@ Partial Public Class fmMain
         Catch ex As Exception
             WriteErr(ex)
         End Try
-        ' This runs after the Try block, so tab index 9 is shown even if loading above failed. It
-        ' depends on the tab order in the designer.
-        tabPage.TabPages(9).TabVisible = True
+        ' This runs after the Try block, so the invoice-settings tab is shown even if loading above
+        ' failed.
+        tabInvSetting.TabVisible = True
 
         ' Printer type and port come from the user's registry settings under AlviRel\IP and are
         ' empty until saved.

@@ -123,7 +123,7 @@ Partial Public Class fmMain
                 mSPO.SuppNo = lSupp.SuppNo
                 ' The list's PO price takes priority. The typed grid price is used only when the
                 ' list price is zero.
-                mSPO.Price = ValFS(lSupp.POPrice)
+                mSPO.Price = lSupp.POPrice
                 If mSPO.Price = 0 Then
                     mSPO.Price = ValFS(.Item(lngR, "price"))
                 End If
@@ -168,11 +168,9 @@ Partial Public Class fmMain
         Dim lngNo As Integer = 0
         Dim sYYMM As String = ""
         Dim rs As FitsRS = Nothing
-        Dim sCode As String
-        sCode = "SINP"
         sYYMM = FormatFS(psSPODate, "yyMM")
         Do While True
-            goFC.GetNextXXNo(sCode, sYYMM, lngNo, GetSPONo)
+            goFC.GetNextXXNo("SINP", sYYMM, lngNo, GetSPONo)
             GetSPONo = My.Application.DeptNo & "-" & sYYMM & "-" & FormatFS(lngNo, "0000")
             goFC.SQL = "select distinct spono from SIN_PO  Where spono = " & QuotStr(GetSPONo, False)
             rs = goFC.Execute()
@@ -190,13 +188,11 @@ Partial Public Class fmMain
         Dim lngR As Integer
         Dim decQty As Decimal
         Dim decPrice As Decimal
-        Dim decTQty As Decimal = 0
         Dim decTAmt As Decimal = 0
         With mSPOGrid
             For lngR = 1 To .LastRow
                 decQty = ValFS(.Item(lngR, "Qty"))
                 decPrice = ValFS(.Item(lngR, "price"))
-                decTQty += decQty
                 decTAmt += decQty * decPrice
             Next
         End With
@@ -301,11 +297,9 @@ Partial Public Class fmMain
     ''' This handler is shared by six date boxes through double-click. The sender is the box that
     ''' receives the picked date.
     ''' </summary>
-    Private Sub txtSPODateB_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSPODateB.DoubleClick, txtSPODateE.DoubleClick, txtQueryDateB.DoubleClick, txtQueryDateE.DoubleClick, txtSinDateB.DoubleClick, txtSinDateE.DoubleClick
+    Private Sub txtSPODateB_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSPODateB.DoubleClick, txtSPODateE.DoubleClick, txtQueryDateB.DoubleClick, txtQueryDateE.DoubleClick, txtSinDateB.DoubleClick, txtSinDateE.DoubleClick
         If frmDate.PickDate(Format(Now, "yyyy-MM-dd"), "") Then
-            Dim sDatePicked As String = frmDate.DatePicked
-            Dim txtX As TextBox = TryCast(sender, TextBox)
-            txtX.Text = sDatePicked
+            TryCast(sender, TextBox).Text = frmDate.DatePicked
         End If
     End Sub
 
@@ -327,7 +321,6 @@ Partial Public Class fmMain
                     ' Row 0 is the header and is never treated as an order.
                     Case e.NewRange.r1 >= 1
                         Dim sSPONo As String = mSPOListGrid.Item(e.NewRange.r1, "SPONo")
-                        Dim sRemark As String = mSPOListGrid.Item(e.NewRange.r1, "remark")
                         mSPOListGrid.SetRowBackColor(e.NewRange.r1, Color.LemonChiffon)
                         If sSPONo = "" Then
                             GoTo ExitHandler
@@ -457,7 +450,6 @@ ExitSub:
                     mSPOGrid.Item(lngR, "price") = mSTKList(lngR - 1).POPrice
                 End If
             Next
-            Dim decTQty As Decimal = 0
             Dim decTAmt As Decimal = 0
             Dim sStkNo As String
             Dim sQty As String
@@ -501,7 +493,6 @@ ExitSub:
                 End If
                 ' The copied line price replaces the price set by the reset above.
                 mSPOGrid.Item(lngM, "price") = decPrice
-                decTQty += ValFS(sQty)
                 decTAmt += ValFS(sQty) * decPrice
             Next
             lblSPO_TotalAmt.Text = FormatFS(decTAmt, "#,##0")

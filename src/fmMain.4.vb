@@ -85,7 +85,6 @@ Partial Public Class fmMain
             Dim sStoreType As String, sStoreName As String
             Dim rsx As FitsRS
             Dim iRNo As Integer
-            Dim sCustNo As String
 
             ' The store link is written only after a successful save, so it carries the saved
             ' CustNo. Each store type and store name pair has one custdata row: one is inserted if
@@ -104,7 +103,6 @@ Partial Public Class fmMain
 
                 Else
                     iRNo = Convert.ToInt32(ValFS(rsx("rno") + ""))
-                    sCustNo = rsx("custNO") + ""
 
                     cntRMT.SQL = "update custdata set custno = " + QuotStr(mEditCust.CustNo, False) + " where rno = " & iRNo
                     cntRMT.Execute("", 0)
@@ -276,7 +274,7 @@ ErrorHnd:
         NoStrokes = Cmpno
     End Function
 
-    Private Sub tabCust_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSPODateE.Enter, txtSPODateB.Enter, txtSPODate.Enter, txtCustName.Enter, txtRemark2.Enter, txtRemark1.Enter, txtCustMark.Enter, txtBillAddr2.Enter, txtBillAddr1.Enter, txtEMail.Enter, txtDept.Enter, txtZip.Enter, txtBNo2.Enter, txtBNo1.Enter, txtFAX.Enter, txtTel.Enter, txtCustSName.Enter, txtRemark.Enter, txtInvNo.Enter, txtSuppName.Enter, txtSINDate.Enter, txtSlipTypeDscp.Enter, txtPayType.Enter, txtSinDateE.Enter, txtSinDateB.Enter, txtRecvDate.Enter, txtRecvAmt.Enter, txtBankNo.Enter, txtBankRmk.Enter, txtNoteNo.Enter, txtNoteDate.Enter, txtRecvRemark.Enter, txtQueryDateE.Enter, txtQueryDateB.Enter
+    Private Sub txtCustName_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSPODateE.Enter, txtSPODateB.Enter, txtSPODate.Enter, txtCustName.Enter, txtRemark2.Enter, txtRemark1.Enter, txtCustMark.Enter, txtBillAddr2.Enter, txtBillAddr1.Enter, txtEMail.Enter, txtDept.Enter, txtZip.Enter, txtBNo2.Enter, txtBNo1.Enter, txtFAX.Enter, txtTel.Enter, txtCustSName.Enter, txtRemark.Enter, txtInvNo.Enter, txtSuppName.Enter, txtSINDate.Enter, txtSlipTypeDscp.Enter, txtPayType.Enter, txtSinDateE.Enter, txtSinDateB.Enter, txtRecvDate.Enter, txtRecvAmt.Enter, txtBankNo.Enter, txtBankRmk.Enter, txtNoteNo.Enter, txtNoteDate.Enter, txtRecvRemark.Enter, txtQueryDateE.Enter, txtQueryDateB.Enter
         ' Only TextBox events are wired here. Selecting all on entry lets typing replace the whole
         ' value.
         TryCast(sender, TextBox).SelectAll()
@@ -301,9 +299,9 @@ ErrorHnd:
                 Dim rs As FitsRS = goFC.Execute("", 0)
 
                 If Not rs.EOF Then
-                    Dim psSelectedCust As String = ""
+                    Dim sSelectedCust As String = ""
                     Dim o As New frmSelect
-                    o.ShowSelect(psSelectedCust, rs, "客戶編號|客戶簡稱|客戶名稱", "", "")
+                    o.ShowSelect(sSelectedCust, rs, "客戶編號|客戶簡稱|客戶名稱", "", "")
                 End If
             End If
         End If
@@ -311,34 +309,34 @@ ErrorHnd:
         If sender Is txtSuppName Then
             If e.KeyCode = Keys.F5 Then
                 '送單
-                Dim sSaleNO As String = ""
+                Dim sCustNo As String = ""
 
                 ' F5 lists suppliers that have slips in this department. With exactly one, it is
                 ' filled in without asking.
                 goFC.SQL = "select distinct suppno  from sale_h where deptno = " & QuotStr(My.Application.DeptNo, False) & " order by suppno "
                 Dim rs As FitsRS = goFC.Execute("", 0)
 
-                Dim SaleList As New KeyPairList, sSuppName As String, sSuppNo As String
+                Dim CustList As New KeyPairList, sSuppName As String, sSuppNo As String
                 Do While Not rs.EOF
                     sSuppNo = rs("suppno") + ""
                     sSuppName = GetCustSName(sSuppNo)
-                    SaleList.Add(sSuppNo, sSuppName)
+                    CustList.Add(sSuppNo, sSuppName)
                     rs.MoveNext()
                 Loop
 
-                If SaleList.Count > 0 Then
-                    If SaleList.Count = 1 Then
-                        txtSuppName.Text = SaleList(0).Value
-                        txtSuppName.Tag = SaleList(0).Key
+                If CustList.Count > 0 Then
+                    If CustList.Count = 1 Then
+                        txtSuppName.Text = CustList(0).Value
+                        txtSuppName.Tag = CustList(0).Key
 
                         '2012.05.04
                         '設定預設付款方式
                         GetDefPayType()
 
                     Else
-                        If (fmCombo.SelectItem(sSaleNO, SaleList, "選擇客戶")) Then
+                        If (fmCombo.SelectItem(sCustNo, CustList, "選擇客戶")) Then
                             txtSuppName.Text = fmCombo.SelectedValue
-                            txtSuppName.Tag = sSaleNO
+                            txtSuppName.Tag = sCustNo
 
                             '2012.05.04
                             '設定預設付款方式
@@ -349,15 +347,15 @@ ErrorHnd:
                 End If
             ElseIf e.KeyCode = Keys.F3 Then
                 '常用客戶
-                Dim sSaleNO As String = ""
+                Dim sCustNo As String = ""
 
                 ' F3 lists the deptcust rows of this department.
                 Dim rs As FitsRS = goFC.RunCommand(goFC.NewCommand("select custno , custname from deptcust where deptno = ? order by custno ", My.Application.DeptNo))
                 If Not rs.EOF Then
 
-                    If (fmCombo.SelectItem(sSaleNO, rs, "常用客戶選單")) Then
+                    If (fmCombo.SelectItem(sCustNo, rs, "常用客戶選單")) Then
                         txtSuppName.Text = fmCombo.SelectedValue
-                        txtSuppName.Tag = sSaleNO
+                        txtSuppName.Tag = sCustNo
 
                         '2012.05.04
                         '設定預設付款方式
@@ -376,7 +374,7 @@ ErrorHnd:
         ' Clears the Enter character so the text box does not take it. Moving on is handled in
         ' KeyDown.
         If e.KeyChar = ChrW(Keys.Enter) Then
-            e.KeyChar = ChrW(0)
+            e.KeyChar = ControlChars.NullChar
         End If
     End Sub
 
@@ -593,35 +591,35 @@ ErrorHnd:
         lblMsg.Text = ""
 
         '檢查已有稅金項目就不加入狂
-        If TAXItemExits() Then
+        If TAXItemExists() Then
             bmBase.DisplblMsg(lblMsg, "已有稅金項目,不得再加入明細", 0)
             Exit Sub
         End If
 
         Dim oSTK As STK = Nothing
         If Not mSelectSTK.STKPick(oSTK) Then Exit Sub
-        Dim oSaleItems As New SALE
-        oSaleItems.STKDscp = oSTK.STKDscp
-        oSaleItems.STKNo = oSTK.STKNo
-        oSaleItems.STKFlag = oSTK.STKFlag
-        oSaleItems.DSpec = oSTK.DSpec
-        oSaleItems.DUnit = oSTK.DUnit
+        Dim oSaleItem As New SALE
+        oSaleItem.STKDscp = oSTK.STKDscp
+        oSaleItem.STKNo = oSTK.STKNo
+        oSaleItem.STKFlag = oSTK.STKFlag
+        oSaleItem.DSpec = oSTK.DSpec
+        oSaleItem.DUnit = oSTK.DUnit
         ' Counts every line in the list, including ones tagged "D" but hidden.
-        oSaleItems.ItemNo = mEditSaleItems.Count + 1
-        oSaleItems.LType = oSTK.LType
-        oSaleItems.Unit = oSTK.Unit
-        oSaleItems.UUnit = oSTK.UUnit
+        oSaleItem.ItemNo = mEditSaleItems.Count + 1
+        oSaleItem.LType = oSTK.LType
+        oSaleItem.Unit = oSTK.Unit
+        oSaleItem.UUnit = oSTK.UUnit
         '2010/08/26
-        oSaleItems.UserID = gCustName
-        oSaleItems.STKName = oSTK.STKName
-        oSaleItems.InPrice = oSTK.SalePrice
+        oSaleItem.UserID = gCustName
+        oSaleItem.STKName = oSTK.STKName
+        oSaleItem.InPrice = oSTK.SalePrice
         ' The quantity starts at 1, so the amount equals the unit price.
-        oSaleItems.InAmt = oSaleItems.InPrice
-        oSaleItems.InQty = 1
+        oSaleItem.InAmt = oSaleItem.InPrice
+        oSaleItem.InQty = 1
         '2012.06.05 增加成本
-        oSaleItems.COST = oSTK.BuyPrice
+        oSaleItem.COST = oSTK.BuyPrice
         ' The cost amount also starts as one unit's cost.
-        oSaleItems.COSTAMT = oSaleItems.COST
+        oSaleItem.COSTAMT = oSaleItem.COST
 
         mSaleGrid.AddRow("")
         Dim i As Integer
@@ -632,14 +630,14 @@ ErrorHnd:
             sCol = mSaleGrid.ColumnName(i)
             Select Case sCol.ToLower
                 Case "inprice", "inamt"
-                    mSaleGrid(mSaleGrid.LastRow, i) = FormatFS(ValFS(oSaleItems(sCol)), gAmtFmt)
+                    mSaleGrid(mSaleGrid.LastRow, i) = FormatFS(ValFS(oSaleItem(sCol)), gAmtFmt)
                 Case Else
-                    mSaleGrid(mSaleGrid.LastRow, i) = oSaleItems(sCol)
+                    mSaleGrid(mSaleGrid.LastRow, i) = oSaleItem(sCol)
             End Select
         Next
 
         '新增到SaleItems
-        mEditSaleItems.Add(oSaleItems)
+        mEditSaleItems.Add(oSaleItem)
 
         mSaleGrid.AutoSize(0, -1)
         mSaleGrid.Row = mSaleGrid.LastRow

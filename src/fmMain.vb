@@ -34,8 +34,7 @@ Partial Public Class fmMain
 #Region " Private"
     '----- electronic invoice 參數的暫存變數 ------
     ''' <summary>
-    ''' Like msVerID, these stay Nothing until filled. Invoice work that reads them must run after
-    ''' they are loaded.
+    ''' This stays Nothing until filled. Invoice work that reads it must run after it is loaded.
     ''' </summary>
     Private msInvE_BNo As String
 
