@@ -26,7 +26,7 @@ Partial Public Class fmMain
     Private Sub fgSale_ValidateEdit(sender As Object, e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles fgSale.ValidateEdit
         Dim newVal As String = mSaleGrid.EditText
         Dim ColName As String = mSaleGrid.ColumnName(e.Col)
-        Dim value, value1 As Decimal
+        Dim Amt, ItemQty As Decimal
 
         Select Case ColName.ToLower
             Case "inprice"
@@ -41,12 +41,12 @@ Partial Public Class fmMain
                 Qty = ValFS(mSaleGrid.Item(e.Row, "inqty"))
                 ' Amounts round half up to a whole number: 12.5 × 3 = 37.5, plus 0.5 gives 38. Int
                 ' floors, so a negative 2.5 becomes -2, not -3.
-                value = Int(UnitPrc * Qty + 0.5)
-                mSaleGrid.Item(e.Row, "inamt") = FormatFS(value, gAmtFmt)
+                Amt = Int(UnitPrc * Qty + 0.5)
+                mSaleGrid.Item(e.Row, "inamt") = FormatFS(Amt, gAmtFmt)
                 mSaleGrid.EditText = FormatFS(UnitPrc, "#,##0.##")
                 ' List index is grid row minus 1. This assumes one header row and grid rows kept
                 ' in the same order as mEditSaleItems.
-                mEditSaleItems(e.Row - 1).InAmt = value
+                mEditSaleItems(e.Row - 1).InAmt = Amt
                 mEditSaleItems(e.Row - 1).InPrice = UnitPrc
             Case "inqty"
                 If IsNumeric(newVal) = False Then
@@ -58,9 +58,9 @@ Partial Public Class fmMain
                 Dim Qty As Decimal
                 Qty = ValFS(newVal)
                 UnitPrc = ValFS(mSaleGrid.Item(e.Row, "inprice"))
-                value = Int(UnitPrc * Qty + 0.5)
-                mSaleGrid.Item(e.Row, "inamt") = FormatFS(value, gAmtFmt)
-                mEditSaleItems(e.Row - 1).InAmt = value
+                Amt = Int(UnitPrc * Qty + 0.5)
+                mSaleGrid.Item(e.Row, "inamt") = FormatFS(Amt, gAmtFmt)
+                mEditSaleItems(e.Row - 1).InAmt = Amt
                 mEditSaleItems(e.Row - 1).InQty = Qty
                 ' A quantity change also recomputes the cost amount from the stored unit cost. A
                 ' price change leaves cost alone.
@@ -69,14 +69,14 @@ Partial Public Class fmMain
             Case "cost"
                 ' Quantity is read from the item list, not the grid, so it reflects the last
                 ' accepted quantity edit.
-                value1 = mEditSaleItems(e.Row - 1).InQty
+                ItemQty = mEditSaleItems(e.Row - 1).InQty
                 If IsNumeric(newVal) = False Then
                     lblMsg.DisplblMsg("成本必須為數字")
                     e.Cancel = True
                     Exit Sub
                 End If
                 mEditSaleItems(e.Row - 1).COST = ValFS(newVal)
-                mEditSaleItems(e.Row - 1).COSTAMT = mEditSaleItems(e.Row - 1).COST * value1
+                mEditSaleItems(e.Row - 1).COSTAMT = mEditSaleItems(e.Row - 1).COST * ItemQty
 
             Case "remark"
                 mEditSaleItems(e.Row - 1).Remark = newVal
@@ -85,16 +85,16 @@ Partial Public Class fmMain
     End Sub
 
     Private Function CalcSaleTotalAmt() As Decimal
-        Dim value As Decimal = 0
+        Dim TotalAmt As Decimal = 0
 
         '## in the begining, incline the TAX Item in the total
         For Each sale In mEditSaleItems
             ' Lines tagged "D" are marked for deletion. They stay in the list so save can delete
             ' their rows, but they never count in the total. The TAX line does count.
             If sale.Tag = "D" Then Continue For
-            value += sale.InAmt
+            TotalAmt += sale.InAmt
         Next
-        Return value
+        Return TotalAmt
     End Function
 
     '發票品名
@@ -208,7 +208,7 @@ Partial Public Class fmMain
         End If
 
         ' A slip cannot be saved without a TAX line that is not marked deleted.
-        If TAXItemExits() = false Then
+        If TAXItemExists() = false Then
             lblMsg.DisplblMsg("未設定營業稅")
             Exit Sub
         End If
@@ -398,7 +398,7 @@ Partial Public Class fmMain
         TaxAmt = Int(TotalAmt * 0.05 + 0.5)
 
         '## 檢查 TaxItem 是否有被設定過
-        If TAXItemExits() Then Exit Sub
+        If TAXItemExists() Then Exit Sub
 
         Dim sop As SALE
         sop = New SALE
@@ -422,13 +422,13 @@ Partial Public Class fmMain
         lblTotalAmt.Text = FormatFS(CalcSaleTotalAmt(), gAmtFmt)
     End Sub
 
-    Private Function TAXItemExits() As Boolean
-        Dim value As Boolean = False
+    Private Function TAXItemExists() As Boolean
+        Dim TaxFound As Boolean = False
         For Each sale In mEditSaleItems
             If sale.Tag = "D" Then Continue For
-            If sale.STKNo = "TAX" Then value = True
+            If sale.STKNo = "TAX" Then TaxFound = True
         Next
-        Return value
+        Return TaxFound
     End Function
 
 
@@ -501,17 +501,17 @@ Partial Public Class fmMain
 
     End Sub
     Private Function GetCustSName(pCustNo As String) As String
-        Dim value As String = ""
+        Dim CustSName As String = ""
         goFC.SQL = "select custsname from cust where custno = " + QuotStr(pCustNo)
         Dim rs As FitsRS
         rs = goFC.Execute
         If rs.EOF Then
             rs.Close()
-            Return value
+            Return CustSName
         End If
-        value = rs("CustSName") & ""
+        CustSName = rs("CustSName") & ""
         rs.Close()
-        Return value
+        Return CustSName
     End Function
 
     Private Sub fgSaleList_AfterRowColChange(sender As Object, e As C1.Win.C1FlexGrid.RangeEventArgs) Handles fgSaleList.AfterRowColChange
@@ -642,19 +642,19 @@ ErrHand:
 
         Me.Enabled = False
 
-        Dim sale As SALE_H
-        sale = New SALE_H
+        Dim saleH As SALE_H
+        saleH = New SALE_H
         ' The copy is a new header dated today. Invoice number, pay type, remark and slip number
         ' are not carried over.
-        sale.SINDate = FormatFS(Now(), gCalendar)
-        sale.SuppNO = mEditSaleH.SuppNO
-        sale.SuppName = mEditSaleH.SuppName
-        sale.SlipType = mEditSaleH.SlipType
-        sale.SlipTypeDscp = mEditSaleH.SlipTypeDscp
-        sale.TaxRate = mEditSaleH.TaxRate
-        sale.UserID = gCustName
+        saleH.SINDate = FormatFS(Now(), gCalendar)
+        saleH.SuppNO = mEditSaleH.SuppNO
+        saleH.SuppName = mEditSaleH.SuppName
+        saleH.SlipType = mEditSaleH.SlipType
+        saleH.SlipTypeDscp = mEditSaleH.SlipTypeDscp
+        saleH.TaxRate = mEditSaleH.TaxRate
+        saleH.UserID = gCustName
 
-        mEditSaleH = sale
+        mEditSaleH = saleH
 
         '## reset the sop key
         Dim Item As SALE

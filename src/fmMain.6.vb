@@ -198,7 +198,7 @@ ErrorHandler:
 
     Private Sub GetRecv(ByVal pIouNo As String)
         On Error GoTo ErrorHandler
-        Dim pCustRS As FitsRS
+        Dim pRecvIRS As FitsRS
         Dim pItemRS As FitsRS
 
         ' An empty number loads nothing and leaves the current receivable in place.
@@ -207,8 +207,8 @@ ErrorHandler:
         Me.Enabled = False
 
         goFC.SQL = "select * from recv_i where iouno = " & QuotStr(pIouNo, False)
-        pCustRS = goFC.Execute("", 0)
-        mEditRecv = New RECV_I(pCustRS)
+        pRecvIRS = goFC.Execute("", 0)
+        mEditRecv = New RECV_I(pRecvIRS)
 
         lblIouAmt.Text = FormatFS(mEditRecv.IouAmt, gAmtFmt)
         lblIouNo.Text = mEditRecv.IouNO
@@ -229,7 +229,7 @@ ErrorHandler:
         pItemRS = goFC.Execute("", 0)
 
         Dim pRecvO As RECV_O
-        Dim pMainToAdd As String
+        Dim pRowText As String
         Dim pSumTotal As Decimal
 
         mEditRecvItems.Clear()
@@ -240,14 +240,14 @@ ErrorHandler:
             pRecvO = New RECV_O(pItemRS)
             pRecvO.PayModeDscp = goFC.CodeDscp("PayMode", pRecvO.PayMode)
 
-            pMainToAdd = FormatFS(pRecvO.RecvDate, gCalendar) & vbTab & _
+            pRowText = FormatFS(pRecvO.RecvDate, gCalendar) & vbTab & _
                             pRecvO.PayModeDscp & vbTab & _
                             FormatFS(pRecvO.RecvAmt, gAmtFmt) & vbTab & _
                             pRecvO.Remark & vbTab & _
                             pRecvO.RNo
 
             mEditRecvItems.Add(pRecvO)
-            mRecvOGrid.AddRow(pMainToAdd)
+            mRecvOGrid.AddRow(pRowText)
 
             pSumTotal += pRecvO.RecvAmt
 
@@ -313,7 +313,7 @@ ErrorHandler:
     Private Sub cmdAddRecvO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddRecvO.Click
         On Error GoTo ErrorHandler
         Dim pRecvO As RECV_O
-        Dim pMainToAdd As String
+        Dim pRowText As String
         Dim pItemRS As FitsRS
         Dim pPayTypeDscp As String
 
@@ -371,13 +371,13 @@ ErrorHandler:
             GoTo ReleaseResource
         End If
 
-        pMainToAdd = FormatFS(pRecvO.RecvDate, gCalendar) & vbTab & _
+        pRowText = FormatFS(pRecvO.RecvDate, gCalendar) & vbTab & _
                                 pRecvO.PayModeDscp & vbTab & _
                                 FormatFS(pRecvO.RecvAmt, gAmtFmt) & vbTab & _
                                 pRecvO.Remark & vbTab & _
                                 pRecvO.RNo
 
-        mRecvOGrid.AddRow(pMainToAdd)
+        mRecvOGrid.AddRow(pRowText)
 
         goFC.SQL = "select paytype from sale_h where sinno = " & QuotStr(mEditRecv.IouNO, False)
         pItemRS = goFC.Execute("", 0)
@@ -510,24 +510,24 @@ ErrorHandler:
 
     Private Sub cmdDeleteRecvO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteRecvO.Click
         On Error GoTo ErrorHandler
-        Dim pPress As Integer
+        Dim pRow As Integer
         Dim pRecvO As RECV_O
 
         lblMsg.Text = ""
 
         If mRecvOGrid.Rows = 1 Then GoTo ReleaseResource
 
-        pPress = mRecvOGrid.Row
+        pRow = mRecvOGrid.Row
 
         ' Ignores the header row and any position outside the data rows.
-        If pPress < 1 OrElse pPress > mRecvOGrid.LastRow Then GoTo ReleaseResource
+        If pRow < 1 OrElse pRow > mRecvOGrid.LastRow Then GoTo ReleaseResource
 
 
         Me.Enabled = False
         If Not frmMsg.ShowMsg("是否要刪除此筆收款記錄?", App.Title, True) Then GoTo ReleaseResource
 
         ' Same row-to-item mapping as in fgRecvO_AfterRowColChange.
-        pRecvO = mEditRecvItems(pPress - 1)
+        pRecvO = mEditRecvItems(pRow - 1)
 
         If Not CheckCloseDate(pRecvO.RecvDate) Then GoTo ReleaseResource
 
@@ -539,8 +539,8 @@ ErrorHandler:
                     " where rno = " & pRecvO.RNo
         goFC.Execute("", 0)
 
-        mEditRecvItems.RemoveAt(pPress - 1)
-        mRecvOGrid.RemoveRow(pPress)
+        mEditRecvItems.RemoveAt(pRow - 1)
+        mRecvOGrid.RemoveRow(pRow)
 
         ' CheckRecvAmt must run first. It rewrites lblNotPaid, and CheckRecvClear reads that label
         ' to decide the paid flag. Its result is ignored here because the payment row is already
@@ -551,7 +551,7 @@ ErrorHandler:
         ' sale_h mirrors the last payment in the list, so it is rewritten only when the deleted
         ' payment was that last one. With none left, pay type, note number and due date are
         ' cleared. Otherwise they are copied from the new last payment.
-        If pPress - 1 = mEditRecvItems.Count Then
+        If pRow - 1 = mEditRecvItems.Count Then
 
             If mEditRecvItems.Count = 0 Then
 
