@@ -4,9 +4,9 @@ Partial Public Class fmMain
     Inherits System.Windows.Forms.Form
 
     Private Sub cmdExportSale_Click(sender As System.Object, e As System.EventArgs) Handles cmdExportSale.Click
-        Dim lrsD As FitsRS
-        Dim sn1 As String, sn2 As String
-        Dim lrsS As STK
+        Dim lrs As FitsRS
+        Dim sQty As String, sSTKNo As String
+        Dim lSTK As STK
         Dim lSale As SALE
         Dim j As Integer
 
@@ -24,33 +24,33 @@ Partial Public Class fmMain
 
         With mSPOItemGrid
             For j = 1 To .LastRow
-                sn2 = .Item(j, "STKNO")
-                sn1 = .Item(j, "qty")
-                If ValFS(sn1) = 0 Then Continue For
+                sSTKNo = .Item(j, "STKNO")
+                sQty = .Item(j, "qty")
+                If ValFS(sQty) = 0 Then Continue For
                 lSale = New SALE
-                lSale.STKNo = sn2
-                goFC.SQL = "Select * from stk where stkno = " & QuotStr(sn2, False)
-                lrsD = goFC.Execute("", 0)
-                If lrsD.EOF Then
-                    lrsS = New STK
+                lSale.STKNo = sSTKNo
+                goFC.SQL = "Select * from stk where stkno = " & QuotStr(sSTKNo, False)
+                lrs = goFC.Execute("", 0)
+                If lrs.EOF Then
+                    lSTK = New STK
                 Else
-                    lrsS = New STK(lrsD)
+                    lSTK = New STK(lrs)
                 End If
-                lSale.STKDscp = lrsS.STKDscp
-                lSale.STKFlag = lrsS.STKFlag
-                lSale.DSpec = lrsS.DSpec
-                lSale.DUnit = lrsS.DUnit
+                lSale.STKDscp = lSTK.STKDscp
+                lSale.STKFlag = lSTK.STKFlag
+                lSale.DSpec = lSTK.DSpec
+                lSale.DUnit = lSTK.DUnit
                 lSale.ItemNo = mEditSaleItems.Count + 1
-                lSale.LType = lrsS.LType
-                lSale.Unit = lrsS.Unit
-                lSale.UUnit = lrsS.UUnit
+                lSale.LType = lSTK.LType
+                lSale.Unit = lSTK.Unit
+                lSale.UUnit = lSTK.UUnit
                 lSale.UserID = gCustName
-                lSale.STKName = lrsS.STKName
-                lSale.InPrice = lrsS.SalePrice
-                lSale.InQty = ValFS(sn1)
-                lSale.COST = CLng(lrsS.BuyPrice)
-                lSale.COSTAMT = CLng(lSale.COST * ValFS(sn1))
-                lSale.InAmt = lSale.InPrice * ValFS(sn1)
+                lSale.STKName = lSTK.STKName
+                lSale.InPrice = lSTK.SalePrice
+                lSale.InQty = ValFS(sQty)
+                lSale.COST = CLng(lSTK.BuyPrice)
+                lSale.COSTAMT = CLng(lSale.COST * ValFS(sQty))
+                lSale.InAmt = lSale.InPrice * ValFS(sQty)
                 mEditSaleItems.Add(lSale)
             Next
         End With
@@ -64,9 +64,7 @@ Partial Public Class fmMain
 
     Private Sub cmdExit_Click(sender As System.Object, e As System.EventArgs) Handles cmdExit.Click
 
-        Dim sMsg As String = ""
-        sMsg = "是否要離開本系統?"
-        If frmSure.ShowMsg(sMsg, "", True) = False Then
+        If frmSure.ShowMsg("是否要離開本系統?", "", True) = False Then
             Exit Sub
         End If
         If chkNextLoginPWD.Checked Then
@@ -75,16 +73,16 @@ Partial Public Class fmMain
         '20130729 只取最新的 ver AlviRel
         Dim lVerNo As String = goFC.Param("AlviRel", My.Application.VerNo)
         If lVerNo > My.Application.VerNo Then
-            Dim PoVer As String = App.Path & "\" & App.EXEName & "_" & My.Application.VerNo & ".exe"
-            Dim New_PoVer As String = App.Path & "\" & App.EXEName & ".exe"
+            Dim lsOld As String = App.Path & "\" & App.EXEName & "_" & My.Application.VerNo & ".exe"
+            Dim lsNew As String = App.Path & "\" & App.EXEName & ".exe"
 
-            If FileExists(PoVer) Then
-                IO.File.Delete(PoVer)
+            If FileExists(lsOld) Then
+                IO.File.Delete(lsOld)
             End If
-            IO.File.Move(New_PoVer, PoVer)
+            IO.File.Move(lsNew, lsOld)
 
             Try
-                Dim fi As New System.IO.FileInfo(New_PoVer)
+                Dim fi As New System.IO.FileInfo(lsNew)
                 Dim url As String = "ftp://" & FTPHost() & "/AlviRel.exe"
                 Dim request As System.Net.FtpWebRequest = Net.WebRequest.Create(url)
                 request.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
@@ -107,13 +105,13 @@ Partial Public Class fmMain
                             Catch ex As Exception
                                 writeStream.Close()
                                 fi.Delete()
-                                IO.File.Move(PoVer, New_PoVer)
+                                IO.File.Move(lsOld, lsNew)
                             End Try
                         End Using
                     End Using
                 End Using
             Catch ex As Exception
-                IO.File.Move(PoVer, New_PoVer)
+                IO.File.Move(lsOld, lsNew)
             End Try
         End If
 
@@ -137,7 +135,7 @@ Partial Public Class fmMain
         GetRecv(mRecvIGrid.Item(1, "iouNo"))
     End Sub
 
-    Private Sub cmdQueryA_Click_1(sender As System.Object, e As System.EventArgs) Handles cmdQueryA.Click
+    Private Sub cmdQueryA_Click(sender As System.Object, e As System.EventArgs) Handles cmdQueryA.Click
         Dim lDateB As String
         Dim lDateE As String
         Dim i As Integer
@@ -150,7 +148,7 @@ Partial Public Class fmMain
         Dim lQGrid As FitsGrid
         Dim lrs As FitsRS
         Dim lrs1 As FitsRS
-        Dim sC As String
+        Dim sInvNo As String
         Dim sRemark As String
         Dim lSumCost As Decimal
 
@@ -191,8 +189,8 @@ Partial Public Class fmMain
                 lClearDate = lrs("ClearDate") & ""
                 goFC.SQL = "select invno from sale_h where sinno = " & QuotStr(lSinNo, False)
                 lrs1 = goFC.Execute("", 0)
-                sC = ""
-                If lrs1.EOF = False Then sC = lrs1("InvNo")
+                sInvNo = ""
+                If lrs1.EOF = False Then sInvNo = lrs1("InvNo")
 
                 goFC.SQL = "select sum(costamt) as sumCost from sale " & _
                            " where sinno = " & QuotStr(lSinNo, False) & _
@@ -216,7 +214,7 @@ Partial Public Class fmMain
                 .Item(.LastRow, "iouamt") = FormatFS(lSumAmt, gAmtFmt) : .Item(.LastRow, "cleardate") = lClearDate
                 .Item(.LastRow, "remark") = sRemark
                 .Item(.LastRow, "cost") = lSumCost
-                .Item(.LastRow, "InvNo") = sC
+                .Item(.LastRow, "InvNo") = sInvNo
                 lrs.MoveNext()
             Loop
             tabResult.TabVisible = True
@@ -241,7 +239,7 @@ Partial Public Class fmMain
         Dim lSumRecv As Decimal
         Dim sRemark As String
         Dim lrsR As FitsRS
-        Dim lSumNRAmt As Decimal
+        Dim lSumRecvAmt As Decimal
         Dim lSumIOUAmt As Decimal
 
         lDateB = txtQueryDateB.Text.Trim
@@ -275,7 +273,7 @@ Partial Public Class fmMain
                      " order by cleardate , iouno "
             lrs = goFC.Execute("", 0)
             lSumIOUAmt = 0
-            lSumNRAmt = 0
+            lSumRecvAmt = 0
             lNowAmt = 0
             Do Until lrs.EOF
                 lSinNo = lrs("IouNo") & ""
@@ -298,7 +296,7 @@ Partial Public Class fmMain
                 If lrsR.EOF = False Then
                     lSumRecv = ValFS(lrsR("sumAmt") & "")
                 End If
-                lSumNRAmt = lSumNRAmt + lSumRecv
+                lSumRecvAmt = lSumRecvAmt + lSumRecv
                 .AddRow(lSinNo)
                 .Item(.LastRow, "custname") = lCustName : .Item(.LastRow, "ioudate") = lIouDate
                 .Item(.LastRow, "iouamt") = FormatFS(lSumAmt, gAmtFmt)
@@ -311,7 +309,7 @@ Partial Public Class fmMain
             tabPage.SelectedTab = tabResult
             lblSumTotal.Text = "銷貨總金額：" & FormatFS(lSumIOUAmt, gAmtFmt)
             DisplblMsg(lblMsg, "結清金額：" & FormatFS(lNowAmt, gAmtFmt) & _
-                       "    收款金額：" & FormatFS(lSumNRAmt, gAmtFmt), 0)
+                       "    收款金額：" & FormatFS(lSumRecvAmt, gAmtFmt), 0)
             .AutoSize(0, -1)
         End With
     End Sub
@@ -332,7 +330,7 @@ Partial Public Class fmMain
         Dim sRemark As String
         Dim sPayMode As String
         Dim sPayModeDscp As String
-        Dim sC As String
+        Dim sInvNo As String
 
         lDateB = txtQueryDateB.Text.Trim
         lDateE = txtQueryDateE.Text.Trim
@@ -373,8 +371,8 @@ Partial Public Class fmMain
 
                 goFC.SQL = "select invno from sale_h where sinno = " & QuotStr(lSinNo, False)
                 lrs1 = goFC.Execute("", 0)
-                sC = ""
-                If lrs1.EOF = False Then sC = lrs1("InvNo")
+                sInvNo = ""
+                If lrs1.EOF = False Then sInvNo = lrs1("InvNo")
 
                 goFC.SQL = "Select custname , ioudate from recv_i where iouno = " & QuotStr(lSinNo, False)
                 lrs1 = goFC.Execute("", 0)
@@ -403,7 +401,7 @@ Partial Public Class fmMain
                     .Item(.LastRow, "recvDate") = lRecvDate
                     .Item(.LastRow, "recvamt") = FormatFS(lSumAmt, gAmtFmt)
                     .Item(.LastRow, "remark") = sRemark
-                    .Item(.LastRow, "InvNo") = sC
+                    .Item(.LastRow, "InvNo") = sInvNo
                     .Item(.LastRow, "PayType") = sPayModeDscp
                     lrs1.MoveNext()
                 Loop
@@ -447,7 +445,6 @@ Partial Public Class fmMain
         Dim lrs1 As FitsRS
         Dim nSumRecv As Decimal
         Dim nSumAmt As Decimal
-        Dim lSumNRAmt As Decimal
 
         lblMsg.Text = ""
         lblSumTotal.Text = ""
@@ -474,7 +471,6 @@ Partial Public Class fmMain
             lrs = goFC.Execute("", 0)
             nSumAmt = 0
             nSumRecv = 0
-            lSumNRAmt = 0
             Do Until lrs.EOF
                 lSinNo = lrs("IouNo") & ""
                 lIouDate = lrs("iouDate") & ""
@@ -512,9 +508,7 @@ Partial Public Class fmMain
 
     Private Sub cboStoreType_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboStoreType.SelectedIndexChanged
         Dim lrs As FitsRS
-        Dim lCorpName As String
 
-        lCorpName = cboStoreType.Text
         cntRMT.SQL = "Select custname , custno , listno from custdata where  corpname = " & QuotStr(cboStoreType.Text, False) & _
                      " order by listno "
         lrs = cntRMT.Execute("", 0)

@@ -11,36 +11,36 @@ Partial Public Class fmMain
 
     Private Sub cmdAddCust_Click(sender As System.Object, e As System.EventArgs) Handles cmdAddCust.Click
 
-        Dim o As DeptCust
+        Dim oDeptCust As DeptCust
         Dim fm As fmQueryCust
         Dim fg As FitsGrid
-        Dim c As CUST
+        Dim oCust As CUST
 
         fg = New FitsGrid(Me.fgCust)
-        c = Nothing
+        oCust = Nothing
 
         '已有客戶時,不再增加
         fm = New fmQueryCust
 
         '不秀出可自助客戶(app)
         fm.chkCommonCust.Visible = False
-        If Not fm.PickCust(c) Then Exit Sub
+        If Not fm.PickCust(oCust) Then Exit Sub
 
         '判斷客戶代號是否已存在...
         If fg.Rows > 1 Then
             '有資料
-            If fg.FindRow(c.CustSName, 1, 1) > 0 Then Exit Sub
+            If fg.FindRow(oCust.CustSName, 1, 1) > 0 Then Exit Sub
             '已經設定了,不需再設一次..
         End If
 
-        o = New DeptCust
-        o.DeptNo = My.Application.DeptNo
-        o.CustNo = c.CustNo
-        o.CustName = c.CustSName
+        oDeptCust = New DeptCust
+        oDeptCust.DeptNo = My.Application.DeptNo
+        oDeptCust.CustNo = oCust.CustNo
+        oDeptCust.CustName = oCust.CustSName
         ' The record is saved before the grid row is added, so the grid only shows saved
         ' customers.
-        o.AddNew(goFC)
-        fg.AddRow(o.CustNo & vbTab & o.CustName)
+        oDeptCust.AddNew(goFC)
+        fg.AddRow(oDeptCust.CustNo & vbTab & oDeptCust.CustName)
 
     End Sub
 
@@ -48,9 +48,9 @@ Partial Public Class fmMain
 
         On Error GoTo ErrorHandler
 
-        Dim o As STK
+        Dim oSTK As STK
         Dim cl As KeyPairList   '物料清單
-        Dim s As SALE
+        Dim oSale As SALE
         Dim Rs As FitsRS
         Dim sKey As String
         Dim sVal As String
@@ -90,26 +90,26 @@ Partial Public Class fmMain
 
         If Rs.EOF Then GoTo NormalExit
 
-        o = New STK(Rs)
-        s = New SALE
-        s.STKDscp = o.STKDscp
-        s.STKNo = o.STKNo
-        s.STKFlag = o.STKFlag
-        s.DSpec = o.DSpec
-        s.DUnit = o.DUnit
+        oSTK = New STK(Rs)
+        oSale = New SALE
+        oSale.STKDscp = oSTK.STKDscp
+        oSale.STKNo = oSTK.STKNo
+        oSale.STKFlag = oSTK.STKFlag
+        oSale.DSpec = oSTK.DSpec
+        oSale.DUnit = oSTK.DUnit
         ' The new line is numbered one past the lines already being edited.
-        s.ItemNo = mEditSaleItems.Count + 1
-        s.LType = o.LType
-        s.Unit = o.Unit
-        s.UUnit = o.UUnit
-        s.UserID = gCustName
-        s.STKName = o.STKName
-        s.InPrice = o.SalePrice
-        s.InAmt = s.InPrice
+        oSale.ItemNo = mEditSaleItems.Count + 1
+        oSale.LType = oSTK.LType
+        oSale.Unit = oSTK.Unit
+        oSale.UUnit = oSTK.UUnit
+        oSale.UserID = gCustName
+        oSale.STKName = oSTK.STKName
+        oSale.InPrice = oSTK.SalePrice
+        oSale.InAmt = oSale.InPrice
         ' Quantity starts at 1, so amount equals unit price and cost amount equals cost.
-        s.InQty = 1
-        s.COST = o.BuyPrice
-        s.COSTAMT = s.COST
+        oSale.InQty = 1
+        oSale.COST = oSTK.BuyPrice
+        oSale.COSTAMT = oSale.COST
 
         mSaleGrid.AddRow("")    '加空白資料列
 
@@ -120,15 +120,15 @@ Partial Public Class fmMain
             sColName = mSaleGrid.ColumnName(i)
             Select Case sColName.ToLower
                 Case "inprice", "inamt"
-                    mSaleGrid.Item(mSaleGrid.LastRow, i) = FormatFS(ValFS(s.Item(sColName)), gAmtFmt)
+                    mSaleGrid.Item(mSaleGrid.LastRow, i) = FormatFS(ValFS(oSale.Item(sColName)), gAmtFmt)
                 Case Else
-                    mSaleGrid.Item(mSaleGrid.LastRow, i) = s.Item(sColName)
+                    mSaleGrid.Item(mSaleGrid.LastRow, i) = oSale.Item(sColName)
             End Select
         Next
 
         ' The line is added to mEditSaleItems after its grid row, so the list and the grid rows
         ' stay in step before the total is worked out.
-        mEditSaleItems.Add(s)
+        mEditSaleItems.Add(oSale)
         mSaleGrid.AutoSize()
         lblTotalAmt.Text = Format(Me.CalcSaleTotalAmt(), "#,##0")
 
@@ -147,7 +147,7 @@ ErrorHandler:
 
         Dim sCustNo As String
         Dim Rs As FitsRS
-        Dim i As Control
+        Dim ctl As Control
         Dim sToken As String
 
         If e.KeyCode <> Keys.Enter Then Exit Sub
@@ -171,15 +171,15 @@ ErrorHandler:
 
         ' A control whose name starts with txt, lbl or cbo shows the CUST field named by the rest
         ' of its name. Renaming such a control changes which field it shows.
-        For Each i In Me.tabCust.Controls
-            sToken = LeftFS(i.Name, 3)
+        For Each ctl In Me.tabCust.Controls
+            sToken = LeftFS(ctl.Name, 3)
             Select Case sToken
                 Case "txt", "lbl", "cbo"
                 Case Else
                     Continue For
             End Select
 
-            i.Text = mEditCust.Item(Mid(i.Name, 4))
+            ctl.Text = mEditCust.Item(Mid(ctl.Name, 4))
         Next
 
         ' Only the customer's own salesperson (CSales equal to the current user) can save changes.
@@ -233,7 +233,7 @@ ErrorHandler:
         Dim sDate As String
         Dim sSinNo As String
         Dim sInvNo As String
-        Dim Rs1 As FitsRS
+        Dim RsSale As FitsRS
         Dim sSINAmt As Decimal
         Dim sSINCostAmt As Decimal
         Dim sSINNetAmt As Decimal
@@ -319,9 +319,9 @@ ErrorHandler:
                     "select sum(inamt) as sumInAmt , sum(costamt) as sumCostAmt from sale " _
                     & "  where sinno =  " & QuotStr(sSinNo) _
                     & "   and stkno <> 'TAX'  "
-                Rs1 = goFC.Execute()
-                sSINAmt = ValFS(Rs1.Item("sumInAmt"))
-                sSINCostAmt = ValFS(Rs1.Item("sumCostAmt"))
+                RsSale = goFC.Execute()
+                sSINAmt = ValFS(RsSale.Item("sumInAmt"))
+                sSINCostAmt = ValFS(RsSale.Item("sumCostAmt"))
                 ' Margin is sales minus cost, e.g. 1,000 − 700 = 300.
                 sSINNetAmt = sSINAmt - sSINCostAmt
 
@@ -346,15 +346,15 @@ ErrorHandler:
                     & "  where sinno =  " & QuotStr(sSinNo) _
                     & "   and stkno <> 'TAX'  "
 
-                Rs1 = goFC.Execute()
+                RsSale = goFC.Execute()
 
-                Do While Not Rs1.EOF
-                    sStkNo = Rs1.Item("stkno")
-                    iQty = Val(Rs1.Item("inqty"))
-                    iAmt = Val(Rs1.Item("inamt"))
-                    iCostAmt = Val(Rs1.Item("costamt"))
+                Do While Not RsSale.EOF
+                    sStkNo = RsSale.Item("stkno")
+                    iQty = Val(RsSale.Item("inqty"))
+                    iAmt = Val(RsSale.Item("inamt"))
+                    iCostAmt = Val(RsSale.Item("costamt"))
                     iNetAmt = iAmt - iCostAmt
-                    sPrice = Val(Rs1.Item("inPrice"))
+                    sPrice = Val(RsSale.Item("inPrice"))
 
                     goFC.SQL = _
                         "select stkname from stk where stkno = " & QuotStr(sStkNo)
@@ -374,7 +374,7 @@ ErrorHandler:
                     .Item(.LastRow, "costamt") = FormatFS(iCostAmt, gAmtFmt)
                     .Item(.LastRow, "netamt") = FormatFS(iNetAmt, gAmtFmt)
 
-                    Rs1.MoveNext()
+                    RsSale.MoveNext()
                 Loop
 
                 ' Grand totals add only the header sums, so they agree with the yellow rows.
@@ -478,7 +478,7 @@ ErrorHandler:
         Dim sMsg As String
         Dim Rs As FitsRS
         Dim cnt As Integer
-        Dim sTmp As String
+        Dim sPrefix As String
         Dim iSPODateB As String, iSPODateE As String
         Dim sDeptNo As String, sSPONO As String, sSuppNO As String, sSINNO As String
         Dim oSIN As SIN
@@ -576,14 +576,14 @@ ErrorHandler:
 
             '建立 Header 資料
             oSIN_H = New SIN_H()
-            sTmp = ""
+            sPrefix = ""
             cnt = 0
             sSINNO = ""
-            sTmp = FormatFS(Now, "yyMMdd")
+            sPrefix = FormatFS(Now, "yyMMdd")
             ' GetNextXXNo fills sSINNO, keyed by the first three characters of the department and
             ' today's yyMMdd. The stored receipt number is those three characters, then "P", then
             ' sSINNO.
-            goFC.GetNextXXNo(LeftFS(sDeptNo, 3), sTmp, cnt, sSINNO)
+            goFC.GetNextXXNo(LeftFS(sDeptNo, 3), sPrefix, cnt, sSINNO)
             oSIN_H.DeptNo = sDeptNo
             oSIN_H.SinDate = FormatFS(Now, gCalendar)
             oSIN_H.SinNo = LeftFS(sDeptNo, 3) & "P" & sSINNO
@@ -619,7 +619,7 @@ ErrorHandler:
                 oSIN.InPrice = ValFS(RsSIN("Price") & "")
                 ' Amount is rounded half up to whole units: price 12.5 × qty 3 = 37.5, saved as
                 ' 38.
-                oSIN.InAmt = Int(CDbl(oSIN.InPrice * oSIN.InQty) + 0.5)
+                oSIN.InAmt = Int(oSIN.InPrice * oSIN.InQty + 0.5)
                 'Pick STK 資料
                 goFC.SQL = "select * from stk  where stkno = " & QuotStr(oSIN.STKNo)
                 RsSTK = goFC.Execute()
@@ -710,10 +710,9 @@ ErrorHandler:
         Dim iDateE As String
         Dim oFG As FitsGrid
         Dim Rs As FitsRS
-        Dim iCNAmt As Decimal
         Dim I As Integer
         Dim oPO As SIN_PO
-        Dim Rs1 As FitsRS
+        Dim RsStk As FitsRS
 
         iDateB = Me.txtQueryDateB.Text.Trim
         iDateE = Me.txtQueryDateE.Text.Trim
@@ -754,22 +753,21 @@ ErrorHandler:
                 & " order by  SPODate , stkno "
 
             Rs = goFC.Execute()
-            iCNAmt = 0
             Do While Not Rs.EOF
                 '叫貨日期	物料編號	物料名稱	數量	單價	金額	備註
                 '-----------------------------------------------------
                 oPO = New SIN_PO(Rs)
                 'Pick Name
                 goFC.SQL = "select stkname from stk where stkno =  " & QuotStr(oPO.STKNo)
-                Rs1 = goFC.Execute()
-                If Rs1.EOF Then
+                RsStk = goFC.Execute()
+                If RsStk.EOF Then
                     oPO.Item("STKName") = ""
                 Else
-                    oPO.Item("STKName") = Rs1.Item("STKName")
+                    oPO.Item("STKName") = RsStk.Item("STKName")
                 End If
 
                 ' Same half-up rounding as receipt lines: qty 3 × price 12.5 = 37.5, shown as 38.
-                oPO.Item("Amt") = Int(CDbl(oPO.Qty * oPO.Price) + 0.5)
+                oPO.Item("Amt") = Int(oPO.Qty * oPO.Price + 0.5)
 
                 .AddRow("")
                 For I = 0 To .LastCol

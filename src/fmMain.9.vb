@@ -9,7 +9,6 @@ Partial Public Class fmMain
         Dim xGrid As FitsGrid
         Dim xRS As FitsRS
         Dim i As Integer
-        Dim sumDate As String
         Dim sumCostAmt, sumNetAmt, sumInAmt As Decimal
         Dim curDate As String
         Dim xCustName As String
@@ -123,7 +122,6 @@ Partial Public Class fmMain
         Dim xGrid As FitsGrid
         Dim xRS As FitsRS
         Dim i As Integer
-        Dim sumDate As String
         Dim sumCostAmt, sumNetAmt, sumInAmt As Decimal
         Dim curDate As String
         Dim xCustName As String
@@ -268,13 +266,10 @@ ErrorHandler:
         Dim xGrid As FitsGrid
         Dim xRS As FitsRS
         Dim i As Integer
-        Dim sumDate As String
         Dim sumRecv As Decimal
-        Dim curDate As String
         Dim xCustName As String
         Dim xIouNo As String
         Dim xPayMode As String
-        Dim xPayMode1 As String
         Dim xNoteNo As String
         Dim xRemark As String
         Dim xRecvDate As String
@@ -348,8 +343,7 @@ ErrorHandler:
                 xRecvAmt = ValFS(xRS.Item("recvAmt") & "")
                 xRemark = xRS.Item("Remark") & ""
                 xRecvDate = xRS.Item("recvdate") & ""
-                xPayMode1 = xRS.Item("PayMode")
-                xPayMode = goFC.CodeDscp("PayMode", xPayMode1)
+                xPayMode = goFC.CodeDscp("PayMode", xRS.Item("PayMode"))
                 xNoteNo = xRS.Item("NoteNo")
                 ' A cheque number is appended to the remark, with a comma if a remark exists.
                 ' Remark "A" and note "123" give "A,支票:123".
@@ -385,12 +379,10 @@ ErrorHandler:
                            " order by  paymode "
                 xRS = goFC.Execute("", 0)
                 Dim xSumAmt As Decimal
-                Dim xPayType As String
                 Dim xPayModeDescrp As String
                 Do While xRS.EOF = False
                     xSumAmt = ValFS(xRS.Item("sumamt") & "")
-                    xPayType = xRS.Item("PayMode")
-                    xPayModeDescrp = goFC.CodeDscp("PayMode", xPayType)
+                    xPayModeDescrp = goFC.CodeDscp("PayMode", xRS.Item("PayMode"))
                     .AddRow(xPayModeDescrp & vbTab & Format(xSumAmt, gAmtFmt))
                     xRS.MoveNext()
                 Loop
@@ -472,24 +464,14 @@ ErrorHandler:
         Dim xGrid As FitsGrid
         Dim xCustNo As String
         Dim xRS As FitsRS
-        Dim xSum As Decimal
         Dim xBuyDate As String
         Dim xStkNO As String
         Dim xStkName As String
         Dim xRemark As String
         Dim xItemString As String
         Dim stkUnit As String
-        Dim stkTaxNo As String
-        Dim stkCat As String
-        Dim stkClass As String
-        Dim xBarcode As String
-        Dim stkCost As Decimal
-        Dim sumQty As Decimal
-        Dim xIdoNo As String
-        Dim xCode As String
-        Dim xSinNo As String
-        Dim xInvAmt As Decimal
-        Dim xInvNo As String
+        Dim stkDscp As String
+        Dim xRNo As String
 
         xGrid = New FitsGrid(fgSale_S)
         ' The grid is cleared first, so a missing customer or an empty result leaves an empty
@@ -515,13 +497,13 @@ ErrorHandler:
             xStkName = ""
             xBuyDate = xRS.Item("BuyDate") & ""
             xRemark = xRS.Item("Remark") & ""
-            stkCat = ""
-            stkClass = ""
-            xCode = xRS.Item("RNO") & ""
-            Call GetSTK(xStkNO, xStkName, stkClass, stkCat)
+            stkUnit = ""
+            stkDscp = ""
+            xRNo = xRS.Item("RNO") & ""
+            Call GetSTK(xStkNO, xStkName, stkDscp, stkUnit)
             ' Tab-separated fields fill columns left to right: RNO, stock number, name, buy date,
             ' remark. Their order must match the grid's column layout.
-            xItemString = xCode & vbTab & xStkNO & vbTab & xStkName & vbTab & xBuyDate _
+            xItemString = xRNo & vbTab & xStkNO & vbTab & xStkName & vbTab & xBuyDate _
                           & vbTab & xRemark
             xGrid.AddRow(xItemString)
             xRS.MoveNext()
@@ -664,7 +646,6 @@ ErrorHandler:
         Dim xColName As String
         Dim xGrid As FitsGrid
         Dim xInt As Integer
-        Dim xFormat As String
         Dim xMsg As String
 
         xGrid = New FitsGrid(fgSale_S)
@@ -682,10 +663,9 @@ ErrorHandler:
                     Exit Sub
                 End If
                 xInt = ValFS(xGrid.EditText)
-                xFormat = "0000"
                 ' Zero-padding keeps text order equal to numeric order for the string sort: "15"
                 ' becomes "0015".
-                xGrid.EditText = FormatFS(xInt, xFormat)
+                xGrid.EditText = FormatFS(xInt, "0000")
 
         End Select
 
