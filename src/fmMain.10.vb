@@ -9,7 +9,6 @@ Partial Public Class fmMain
     Private Sub cmdInvE_SetNextBatch_Click(sender As Object, e As EventArgs) Handles cmdInvE_SetNextBatch.Click
         On Error GoTo Err_Handler
         Dim sCmd As String
-        Dim sRtn As String = ""
         Dim sInvDataFile As String
         Dim sInvNoBEFile As String
         Dim sInvNoB As String
@@ -18,7 +17,6 @@ Partial Public Class fmMain
         Dim sMsg As String
         Dim sInvYm As String
         Dim sYearTerm As String
-        Dim sNow As String
         Dim sMode As String
         Dim sEndPoint As String
 
@@ -114,10 +112,8 @@ Partial Public Class fmMain
 
         sYearTerm = ""
         sInvYm = ""
-        sNow = ""
-        sNow = FormatFS(Date.Now, "yyyy-MM-dd")
         ' A failed year-term lookup ends the routine with no message of its own here.
-        If Not getInvYearTerm(sNow, sYearTerm, sInvYm) Then
+        If Not getInvYearTerm(FormatFS(Date.Now, "yyyy-MM-dd"), sYearTerm, sInvYm) Then
             GoTo Exit_Handler
         End If
 
@@ -220,7 +216,6 @@ Err_Handler:
             End If
             .InvType = "2"
 
-            Dim sInvData As String = ""
             .InvNO = "XX00009999"
             .InvDate = "2019/03/22"
             .StoreID = "AlviRel"
@@ -289,7 +284,6 @@ Err_Handler:
     Private Function setNextBatch(psInvNoBEFile As String, ByRef psInvNoB As String, ByRef psInvNoE As String, ByRef psApplyNo As String) As Boolean
         On Error GoTo Err_Handler
         Dim sAry() As String
-        Dim sSQL As String = ""
         Dim sLine As String = ""
         Dim sInvNoB As String = ""
         Dim sInvNoE As String = ""
@@ -358,7 +352,7 @@ Err_Handler:
 
     Private Function GetNextInvNo(ByRef psInvNo As String) As Boolean
         On Error GoTo Err_Handler
-        Dim sInvNo As String = ""
+        Dim sMsg As String = ""
         Dim iRtn As Integer
         Dim iRno As Integer
         Dim rs As FitsRS
@@ -371,8 +365,8 @@ Err_Handler:
             goFC.SQL = "Select * from invnobe where inuseflag = 'Y' "
             rs = goFC.Execute
             If rs.EOF Then
-                sInvNo = "沒有正使用的發票批次"
-                frmMsg.ShowMsg(sInvNo, App.Title)
+                sMsg = "沒有正使用的發票批次"
+                frmMsg.ShowMsg(sMsg, App.Title)
                 GoTo Exit_Handler
             End If
 
@@ -384,26 +378,26 @@ Err_Handler:
             ' This is a string comparison, which gives numeric order only because InvNoNext and
             ' InvNoE share the prefix and the 8-digit zero padding.
             If sInvNoNext > sInvNoE Then
-                sInvNo = "該發票批次已用完" & sInvNoB & "-" & sInvNoE
-                frmMsg.ShowMsg(sInvNo, App.Title)
+                sMsg = "該發票批次已用完" & sInvNoB & "-" & sInvNoE
+                frmMsg.ShowMsg(sMsg, App.Title)
                 GoTo Exit_Handler
             End If
 
             ' Only the last 8 characters are treated as the running number and the 2-character
             ' prefix is kept, so "AB00000123" becomes "AB00000124"; the zero padding keeps every
             ' number the same length for the string comparison above.
-            Dim sTemp As String = LeftFS(sInvNoNext, 2) & FormatFS(ValFS(RightFS(sInvNoNext, 8)) + 1, New String("0"c, 8))
+            Dim sInvNoNew As String = LeftFS(sInvNoNext, 2) & FormatFS(ValFS(RightFS(sInvNoNext, 8)) + 1, New String("0"c, 8))
             ' The update matches on the InvNoNext value just read, so if another caller advanced
             ' the batch first, no row changes and the loop reads the batch again instead of
             ' issuing a duplicate number.
-            Dim sCMD As String = " update invnobe set InvNoNext = " & QuotStr(sTemp) & " where rno = " & iRno & " and invnonext = " & QuotStr(sInvNoNext)
+            Dim sCMD As String = " update invnobe set InvNoNext = " & QuotStr(sInvNoNew) & " where rno = " & iRno & " and invnonext = " & QuotStr(sInvNoNext)
             iRtn = 0
             goFC.Execute(sCMD, iRtn)
             ' Zero affected rows means the number was taken in between; it is logged and the loop
             ' retries until an update succeeds or the batch is used up.
             If iRtn < 1 Then
-                sInvNo = "該發票號已被取走,重新再取號" & sInvNoNext
-                WriteLog(sInvNo)
+                sMsg = "該發票號已被取走,重新再取號" & sInvNoNext
+                WriteLog(sMsg)
             Else
                 Exit Do
             End If
@@ -564,7 +558,6 @@ Err_Handler:
     Private Sub cmdInvPrintPort_Click(sender As Object, e As EventArgs) Handles cmdInvPrintPort.Click
         On Error GoTo Err_Handler
         Dim vPrinter As frmCombo
-        Dim sCode As String = ""
         Dim sName As String = ""
 
         vPrinter = New frmCombo
@@ -603,13 +596,12 @@ Err_Handler:
 
     Private Sub cmdTestInv_Click(sender As Object, e As EventArgs) Handles cmdTestInv.Click
         On Error GoTo Err_Handler
-        Dim liAmt As Decimal
-        Dim slsList As New List(Of String)
+        Dim ldAmt As Decimal
         Dim sAmt As String = ""
-        Dim sRtn As String
+        Dim sInvNo As String
         Dim sBuyerNo As String
 
-        liAmt = 0
+        ldAmt = 0
         sBuyerNo = ""
         ' Cancelling the buyer number ends the test silently; an empty number is still accepted.
         If frmANumKey.ShowInput2(sBuyerNo, _T("請輸入客戶統一編號")) = False Then GoTo Exit_Handler
@@ -624,9 +616,9 @@ Err_Handler:
             frmMsg.ShowMsg("發票金額不能為0!!!")
             GoTo Exit_Handler
         End If
-        liAmt = ValFS(sAmt)
-        sRtn = ""
-        ProcInvoice(sBuyerNo, "電腦週邊", liAmt, "001A190326-003", sRtn)
+        ldAmt = ValFS(sAmt)
+        sInvNo = ""
+        ProcInvoice(sBuyerNo, "電腦週邊", ldAmt, "001A190326-003", sInvNo)
 Exit_Handler:
         On Error Resume Next
         Exit Sub

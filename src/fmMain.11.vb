@@ -8,39 +8,31 @@ Partial Public Class fmMain
 
     Private Function ProcInvoice(ByVal pvCustBNo As String, ByVal pvTotalDscp As String, ByVal pdInvAmt As Decimal, ByVal pvSinno As String, ByRef psInvNo As String) As Boolean
         ' With Resume Next in the handler, an error is logged and execution continues at the next
-        ' statement. vStr holds the last completed step, so the log shows how far the invoice got.
+        ' statement. vStep holds the last completed step, so the log shows how far the invoice got.
         On Error GoTo ErrorHandler
         Dim vDate As Date
         Dim vDateStr As String
         Dim voInvPrn As InvPrinter
-        Dim vbPrintInv As Boolean
-        Dim vStr As String
+        Dim vStep As String
         Dim vValue As String = ""
 
-        Dim vbErr As Boolean
-
-        vStr = ""
+        vStep = ""
         ProcInvoice = False
 
         Dim uINVOICE As New INVOICE
 
         Dim vNextNo As String = ""
-        vbPrintInv = False
-        vbErr = False
         vSQL = ""
 
         Dim vMsg As String
         Dim items As List(Of String)
         Dim vList As String
-        Dim vTotalDscp As String
-
-        vTotalDscp = pvTotalDscp
 
         ' If no next number is available, the function returns False and nothing is saved.
         If Not GetNextInvNo(vNextNo) Then Exit Function
 
         vDate = Now()
-        vStr = "dOPDate=" & vDate
+        vStep = "dOPDate=" & vDate
         vDateStr = FormatFS(vDate, gCalendar)
         gvInvE = "Y"
 
@@ -81,7 +73,7 @@ Partial Public Class fmMain
         End If
         voInvPrn.InvType = "2"
 
-        vStr = "moInvPrn Init OK"
+        vStep = "moInvPrn Init OK"
 
         uINVOICE.InvNo = vNextNo
         uINVOICE.CheckNo = pvSinno
@@ -103,10 +95,10 @@ Partial Public Class fmMain
             Exit Function
         End If
 
-        vStr = "uINVOICE.AddNew OK"
+        vStep = "uINVOICE.AddNew OK"
 
         voInvPrn.InvNO = uINVOICE.InvNo
-        vStr = "moInvPrn.InvNo=" & voInvPrn.InvNO
+        vStep = "moInvPrn.InvNo=" & voInvPrn.InvNO
 
         voInvPrn.InvDate = vDateStr
         voInvPrn.StoreID = uINVOICE.StoreID
@@ -124,7 +116,7 @@ Partial Public Class fmMain
         voInvPrn.RandomCode = Format(Int(Rnd() * 9999), "0000")
         items = New List(Of String)
         Dim item As String
-        If Not saveInvE_FIBO(vTotalDscp, voInvPrn, items) Then
+        If Not saveInvE_FIBO(pvTotalDscp, voInvPrn, items) Then
             vMsg = "電子發票寫入資料庫有問題,本交易無法開立發票"
             frmMsg.ShowMsg(vMsg, "", False)
             WriteLog("ProcInvoice:" & vMsg)
@@ -163,7 +155,7 @@ Partial Public Class fmMain
         vList = vList & "," & uINVOICE.InvAmt                '總計
         vList = vList & "," & voInvPrn.PayType               '付款方式
         vList = vList & "," & voInvPrn.CarrierType           '載具型別
-        vList = vList & "," & vTotalDscp                     '品名
+        vList = vList & "," & pvTotalDscp                    '品名
         vList = vList & "," & voInvPrn.NTAmt                '免稅金額
 
         ' A failed write only shows a warning. The invoice stays saved and is still printed.
@@ -172,7 +164,7 @@ Partial Public Class fmMain
             frmMsg.ShowMsg(vMsg, "", False)
         End If
 
-        vStr = "WriteInvE.OK"
+        vStep = "WriteInvE.OK"
 
         voInvPrn.PrintInv_T70E2(items, False)
 
@@ -186,12 +178,12 @@ ExitFunction:
         On Error Resume Next
         Exit Function
 ErrorHandler:
-        ErrorProc("ProcInvoice:" & vStr)
+        ErrorProc("ProcInvoice:" & vStep)
         Resume Next
     End Function
     Private Sub cmdPrintInv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintInv.Click
         On Error GoTo ErrorHandler
-        Dim vDiscountSet As String
+        Dim vTotalDscp As String
         Dim vMsg As String
         Dim vInvAmt As Decimal
         Dim vInvNo As String
@@ -249,7 +241,7 @@ ErrorHandler:
             Exit Sub
         End If
 
-        vDiscountSet = "電腦週邊"
+        vTotalDscp = "電腦週邊"
         Dim objForm As New frmCombo
         With objForm
             ' Keeping only the fixed row means the list holds just the four choices. Column 0
@@ -273,17 +265,17 @@ ErrorHandler:
 
         ' An empty pick or empty typed name keeps the default item name.
         If vKeyin <> "" Then
-            vDiscountSet = vKeyin
+            vTotalDscp = vKeyin
         End If
 
         vInvNo = ""
-        If Not ProcInvoice(vInvBNo, vDiscountSet, vInvAmt, vSinNo, vInvNo) Then Exit Sub
+        If Not ProcInvoice(vInvBNo, vTotalDscp, vInvAmt, vSinNo, vInvNo) Then Exit Sub
         vMsg = "發票號碼:" & vInvNo
         frmMsg.ShowMsg(vMsg, "", False)
 
         ' Links the new invoice number to the sale header, the sale lines and the receivable rows,
         ' which are keyed by the sale number.
-        goFC.SQL = "update invoice set remark = " & QuotStr(vDiscountSet) & " where invno = " & QuotStr(vInvNo)
+        goFC.SQL = "update invoice set remark = " & QuotStr(vTotalDscp) & " where invno = " & QuotStr(vInvNo)
         goFC.Execute()
 
         goFC.SQL = "update sale_h set invno = " & QuotStr(vInvNo) & " where sinno = " & QuotStr(vSinNo)
@@ -335,7 +327,6 @@ ErrorHandler:
 
         vDate = ""
         vDate = FormatFS(Now, "yyyy-MM-dd")
-        Dim vPOSID As String = "001"
 
         If vInvNo = "" Then
             GoTo ErrorExit
@@ -351,7 +342,6 @@ ErrorHandler:
         ' The void file carries the invoice's own date, not today's date.
         vDate = vRS("InvDate") & ""
         vDelMark = vRS("delmark") & ""
-        vPOSID = vRS("POSID") & ""
         vBNo = vRS("BNo") & ""
         vAmt = vRS("InvAmt") & ""
 
@@ -405,10 +395,7 @@ ErrorHandler:
             frmMsg.ShowMsg(vMsg, "", False)
         End If
 
-        Dim args As String
-        args = "du"
-
-        StartProg("InvPost.exe", args, 0)
+        StartProg("InvPost.exe", "du", 0)
 
 ErrorExit:
         On Error Resume Next
@@ -423,13 +410,11 @@ ErrorHandler:
     Private Sub cmdUpdateProg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUpdateProg.Click
         On Error GoTo ErrorHandler
 
-        Dim vProgName As String
         ' Hidden while the update runs so it cannot be started twice. It is shown again at
         ' ExitSub.
         cmdUpdateProg.Visible = False
         DoEvents()
-        vProgName = "AlviRel.EXE"
-        FTPUpdateProg(vProgName, True)
+        FTPUpdateProg("AlviRel.EXE", True)
 
 ExitSub:
         On Error Resume Next
