@@ -30,26 +30,24 @@ Class App
 
     Public Shared ReadOnly Property UpdateDate() As String
         Get
-            Dim mFilePath As String
-            Dim mFileInfo As FileInfo
+            Dim lsFilePath As String
+            Dim lFileInfo As FileInfo
 
             ' Assumes the executable is named after the assembly; a renamed exe points at a file
             ' that does not exist.
-            mFilePath = App.Path & "\" & App.EXEName & ".exe"
+            lsFilePath = App.Path & "\" & App.EXEName & ".exe"
 
-            mFileInfo = New FileInfo(mFilePath)
+            lFileInfo = New FileInfo(lsFilePath)
 
             ' HH gives 24-hour time, so these strings sort in time order.
-            Return Format(mFileInfo.LastWriteTime, "yyyy-MM-dd HH:mm:ss")
+            Return Format(lFileInfo.LastWriteTime, "yyyy-MM-dd HH:mm:ss")
         End Get
     End Property
 
 
     Public Shared ReadOnly Property PrevInstance() As Boolean
         Get
-            Dim strName As String = App.EXEName
-
-            Dim arrProcesses() As Process = System.Diagnostics.Process.GetProcessesByName(strName)
+            Dim arrProcesses() As Process = Process.GetProcessesByName(App.EXEName)
 
             ' The list includes this process, so more than one means another process with the same
             ' name is running.

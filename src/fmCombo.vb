@@ -7,10 +7,6 @@ Public Class fmCombo
     ''' </summary>
     Private _list As KeyPairList
     Private _buttonList As new List(Of Button)
-    ''' <summary>
-    ''' The button loop in fmCombo_Load counts 0 To 6 on its own, so it must change together with
-    ''' this count.
-    ''' </summary>
     Private Const ButtonCount As Integer = 7
     Private _page As Integer = 0    '目前頁數, 從0開始
     Private _totalPage As Integer = 0   '總頁數
@@ -148,7 +144,7 @@ Public Class fmCombo
         Dim width = pnButton.Width - margin * 2
         Dim height As Integer = Int(((pnButton.Height - (margin * 2))) / ButtonCount) - 1
         ' Buttons start hidden. DispPage shows only those that hold a code on the current page.
-        For i As Integer = 0 To 6
+        For i As Integer = 0 To ButtonCount - 1
             Dim btn As New Button
             btn.BackColor = Color.OldLace
             btn.FlatStyle = FlatStyle.Popup

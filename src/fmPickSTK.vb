@@ -34,15 +34,15 @@ Public Class fmPickSTK
 
         Dim lcLType As String
         goFC.SQL = " select distinct  ltype from stk order by ltype "
-        Dim lrs1 As FitsRS = goFC.Execute("", 0)
+        Dim lrsLType As FitsRS = goFC.Execute("", 0)
         cboLType.Items.Clear()
         ' The filter handler compares against this text, so it must stay the first item.
         cboLType.Items.Add("全部")
-        While lrs1.EOF = False
+        While lrsLType.EOF = False
             ' Appending "" turns a null LType into an empty string.
-            lcLType = lrs1.Item("LType") & ""
+            lcLType = lrsLType.Item("LType") & ""
             cboLType.Items.Add(lcLType)
-            lrs1.MoveNext()
+            lrsLType.MoveNext()
         End While
         cboLType.DropDownStyle = ComboBoxStyle.DropDownList
         cboLType.SelectedIndex = 0
@@ -80,7 +80,7 @@ Public Class fmPickSTK
         Me.lblMsg.Text = ""
     End Sub
 
-    Private Sub cmdSelectCust_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectSTK.Click
+    Private Sub cmdSelectSTK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectSTK.Click
         Try
             Me.lblMsg.Text = ""
 

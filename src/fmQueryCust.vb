@@ -65,11 +65,10 @@ Public Class fmQueryCust
                                      "bno1 like " & bmBase.QuotStr("%" & txtFindText.Text.Trim & "%", False) & " or " & _
                                      "bno2 like " & bmBase.QuotStr("%" & txtFindText.Text.Trim & "%", False) & ")"
         ElseIf chkDispCust.Checked = False Then
-            Dim tmpStr = bmBase.gCustName
-            tmpStr = Replace(bmBase.gCustName, "定", "光", 1)
-            ' With no search text and show-all unchecked, only rows whose csales matches tmpStr
+            Dim lCSales As String = Replace(bmBase.gCustName, "定", "光", 1)
+            ' With no search text and show-all unchecked, only rows whose csales matches lCSales
             ' are listed.
-            FitsDB.goFC.SQL = FitsDB.goFC.SQL & "and csales = " & bmBase.QuotStr(tmpStr, False)
+            FitsDB.goFC.SQL = FitsDB.goFC.SQL & "and csales = " & bmBase.QuotStr(lCSales, False)
         End If
 
         FitsDB.goFC.SQL = FitsDB.goFC.SQL & " order by custno "
