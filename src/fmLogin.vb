@@ -2,7 +2,6 @@ Public Class fmLogin
 
 #Region "Declare"
     Private mDeptList As New List(Of xxCODE)
-    Private mDeptMap As New Dictionary(Of String, Integer)
     Private mbOK As Boolean = False
 
 #End Region
